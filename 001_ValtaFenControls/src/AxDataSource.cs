@@ -331,6 +331,7 @@ namespace ValtaFen.Controls
             {
                 (data as DataView).ListChanged += new ListChangedEventHandler(AxDataSource_ListChanged);
                 AddTableEventHandlers((data as DataView).Table);
+                sort = (data as DataView).Sort;
                 GetSortedColumns();
             }
 
@@ -1083,8 +1084,8 @@ namespace ValtaFen.Controls
 
         /// <summary>
         /// Compares grouped columns first, so that rows of one group end up adjacent, and then the
-        /// sorted columns in order. The first difference decides. Column names that are not found,
-        /// and column types other than the four handled here, add nothing.
+        /// sorted columns in order, a DESC column reversed. The first difference decides. Column
+        /// names that are not found, and column types other than the four handled here, add nothing.
         /// </summary>
         public int Compare(AxRow a1, AxRow a2)
         {
@@ -1161,7 +1162,7 @@ namespace ValtaFen.Controls
                         int cx = c.ToString(v1).CompareTo(c.ToString(v2));
                         if (cx != 0)
                         {
-                            return cx;
+                            return sortedcolumns[i].Desc ? -cx : cx;
                         }
                     }
 
@@ -1172,7 +1173,7 @@ namespace ValtaFen.Controls
                         int cx = vv1.CompareTo(vv2);
                         if (cx != 0)
                         {
-                            return cx;
+                            return sortedcolumns[i].Desc ? -cx : cx;
                         }
                     }
                     if (c.ColumnType == ColumnType.DateTime)
@@ -1182,7 +1183,7 @@ namespace ValtaFen.Controls
                         int cx = vv1.CompareTo(vv2);
                         if (cx != 0)
                         {
-                            return cx;
+                            return sortedcolumns[i].Desc ? -cx : cx;
                         }
                     }
                     if (c.ColumnType == ColumnType.Numeric)
@@ -1192,7 +1193,7 @@ namespace ValtaFen.Controls
                         int cx = vv1.CompareTo(vv2);
                         if (cx != 0)
                         {
-                            return cx;
+                            return sortedcolumns[i].Desc ? -cx : cx;
                         }
                     }
 

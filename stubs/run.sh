@@ -1,0 +1,26 @@
+#!/usr/bin/env bash
+# Runs brabeRel with its stand-ins on this machine.
+#   stubs/run.sh test   builds everything and runs every test
+#   stubs/run.sh start  builds and starts brabeRel (under Xvfb when no display is set)
+# Both map the host names that the code fixes to this machine and start the stand-in servers
+# (head office on port 80, mail on port 25) for as long as they run.
+set -euo pipefail
+cd "$(dirname "$0")/.."
+export MONO_IOMAP=all
+grep -q "updates.example" /etc/hosts || echo "127.0.0.1 updates.example downloads.example mail.sender.example" >> /etc/hosts
+dotnet build brabeRel.sln -nologo -v q
+data=${BRABEREL_STUBS_DATA:-/tmp/brabeRel-stubs}
+mkdir -p "$data/mail"
+mono stubs/HeadOffice/bin/Debug/net48/HeadOffice.exe 80 "$data/headoffice" > "$data/headoffice.log" 2>&1 &
+servers=$!
+mono stubs/MailReceiver/bin/Debug/net48/MailReceiver.exe 25 "$data/mail" > "$data/mail.log" 2>&1 &
+servers="$servers $!"
+trap 'kill $servers 2>/dev/null || true' EXIT
+sleep 2
+case "${1:-start}" in
+  test)
+    if [ -n "${DISPLAY:-}" ]; then dotnet test brabeRel.sln --no-build; else xvfb-run -a dotnet test brabeRel.sln --no-build; fi ;;
+  start)
+    cd 003_brabeRel/src/bin/Debug/net48
+    if [ -n "${DISPLAY:-}" ]; then mono brabeRel.exe; else xvfb-run -a mono brabeRel.exe; fi ;;
+esac
