@@ -43,7 +43,7 @@ Module FileSpecific
 
     Public Sub purgeDossierOlder60()
 
-        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         Dim di As New DirectoryInfo(path)
 
         For Each fi As FileInfo In di.GetFiles
@@ -65,7 +65,7 @@ Module FileSpecific
         ' Backups are searched in the device root, not the application folder.
         Dim di As New DirectoryInfo("\")
         Dim cpt As Long = 0
-        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+        Dim path As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
 
 
         fiArr = di.GetFiles("back_*.sdf")

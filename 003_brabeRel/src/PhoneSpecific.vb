@@ -83,7 +83,7 @@ Module PhoneSpecific
     End Sub
     Public Sub internalBackup()
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        Dim appPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName().CodeBase)
+        Dim appPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         Dim di As DirectoryInfo = New DirectoryInfo(appPath)
         File.Copy("\braberel.sdf", "\back_braberel" & Format(Now, "yyyyMMddhhmmss") & ".sdf")
     End Sub
