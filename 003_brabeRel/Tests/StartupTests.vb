@@ -53,14 +53,10 @@ Public Class StartupTests
     Public Sub UpdateCheck_NewerVersion_TellsTheUser()
         Dim v As Version = RunningVersion()
         Dim url As String = Serve(UpdateXml(New Version(v.Major + 1, 0, 0, 0).ToString())) & "belvozoV2-4/update.xml"
-        ' the message box is modal: close it as a user would
-        Dim closer As New Thread(Sub()
-                                     Dim p As Process = Process.Start("xdotool", "search --sync --name ""Mise"" windowfocus --sync %1 key --clearmodifiers Return")
-                                     p.WaitForExit()
-                                 End Sub)
-        closer.IsBackground = True
-        closer.Start()
-        Assert.True(New WmAutoUpdate.Updater(url).CheckForNewVersion())
+        Using boxes As New MessageBoxes()
+            Assert.True(New WmAutoUpdate.Updater(url).CheckForNewVersion())
+            Assert.Equal(1, boxes.Texts.Count)
+        End Using
     End Sub
 
     <Fact>

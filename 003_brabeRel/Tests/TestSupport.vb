@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' The program's forms share one database file and Mono's one windowing thread: tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Answers the message boxes that the code under test shows while it runs on the test's thread:
 ''' each box gets a click on the next button text queued in the constructor, else on its first
