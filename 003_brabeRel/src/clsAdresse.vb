@@ -254,12 +254,12 @@ Public Class clsAdresse
             If dsFieldData.Tables(0).Rows.Count = 0 Then
                 ' When no date exists, this fixed fallback date is returned instead of Nothing.
                 ' Callers can recognise "never checked" only by this value.
-                getDerniereVerif = "30/12/1899"
+                getDerniereVerif = #12/30/1899#
             Else
                 If Not IsDBNull(dsFieldData.Tables(0).Rows(0)("ladate")) Then
                     getDerniereVerif = dsFieldData.Tables(0).Rows(0)("ladate")
                 Else
-                    getDerniereVerif = "30/12/1899"
+                    getDerniereVerif = #12/30/1899#
                 End If
             End If
         End With

@@ -58,10 +58,10 @@ Public Class clsClient
             If Not IsDBNull(data.Rows(0).Item("pcf_email")) Then Me.email = data.Rows(0).Item("pcf_email") Else Me.email = ""
             If Not IsDBNull(data.Rows(0).Item("xxx_41r4")) Then Me.r4 = data.Rows(0).Item("xxx_41r4") Else Me.r4 = False
             If Not IsDBNull(data.Rows(0).Item("xxx_45r5")) Then Me.r5 = data.Rows(0).Item("xxx_45r5") Else Me.r5 = False
-            If Not IsDBNull(data.Rows(0).Item("xxx_42dr4")) Then Me.dateN4 = data.Rows(0).Item("xxx_42dr4") Else Me.dateN4 = "30/12/1899"
-            If Not IsDBNull(data.Rows(0).Item("xxx_46dr5")) Then Me.dateN5 = data.Rows(0).Item("xxx_46dr5") Else Me.dateN5 = "30/12/1899"
-            If Not IsDBNull(data.Rows(0).Item("xxx_44dq4")) Then Me.dateQ4 = data.Rows(0).Item("xxx_44dq4") Else Me.dateQ4 = "30/12/1899"
-            If Not IsDBNull(data.Rows(0).Item("xxx_48dq5")) Then Me.dateQ5 = data.Rows(0).Item("xxx_48dq5") Else Me.dateQ5 = "30/12/1899"
+            If Not IsDBNull(data.Rows(0).Item("xxx_42dr4")) Then Me.dateN4 = data.Rows(0).Item("xxx_42dr4") Else Me.dateN4 = #12/30/1899#
+            If Not IsDBNull(data.Rows(0).Item("xxx_46dr5")) Then Me.dateN5 = data.Rows(0).Item("xxx_46dr5") Else Me.dateN5 = #12/30/1899#
+            If Not IsDBNull(data.Rows(0).Item("xxx_44dq4")) Then Me.dateQ4 = data.Rows(0).Item("xxx_44dq4") Else Me.dateQ4 = #12/30/1899#
+            If Not IsDBNull(data.Rows(0).Item("xxx_48dq5")) Then Me.dateQ5 = data.Rows(0).Item("xxx_48dq5") Else Me.dateQ5 = #12/30/1899#
             Me.r17 = False
             charger_ = True
         Else

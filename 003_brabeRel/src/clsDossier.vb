@@ -49,7 +49,7 @@ Public Class clsDossier
             If Not IsDBNull(data.Rows(0).Item("codeclient")) Then Me.codeClient = data.Rows(0).Item("codeclient") Else Me.codeClient = ""
             If Not IsDBNull(data.Rows(0).Item("code_adresse")) Then Me.codeAdresse = data.Rows(0).Item("code_adresse") Else Me.codeAdresse = ""
             If Not IsDBNull(data.Rows(0).Item("statut_dossier")) Then Me.statutDossier = data.Rows(0).Item("statut_dossier") Else Me.statutDossier = ""
-            If Not IsDBNull(data.Rows(0).Item("date_statut")) Then Me.dateStatut = data.Rows(0).Item("date_statut") Else Me.dateStatut = "30/12/1899"
+            If Not IsDBNull(data.Rows(0).Item("date_statut")) Then Me.dateStatut = data.Rows(0).Item("date_statut") Else Me.dateStatut = #12/30/1899#
             If Not IsDBNull(data.Rows(0).Item("code_metier")) Then Me.codeMetier = data.Rows(0).Item("code_metier") Else Me.codeMetier = ""
             If Not IsDBNull(data.Rows(0).Item("livraison")) Then Me.livraison = data.Rows(0).Item("livraison") Else Me.livraison = False
             If Not IsDBNull(data.Rows(0).Item("code_docref")) Then Me.codeDocRef = data.Rows(0).Item("code_docref") Else Me.codeDocRef = ""

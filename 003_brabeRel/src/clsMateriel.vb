@@ -272,7 +272,7 @@ Public Class clsMateriel
             Else
                 ' A null verification date becomes this placeholder date. The next save writes it
                 ' back as a real value, so after a load and save the column no longer holds null.
-                dateDerniereVerification = "30/12/1899"
+                dateDerniereVerification = #12/30/1899#
             End If
             If (Not IsDBNull(dtFieldData.Rows(0).Item("nom_tech"))) Then
                 nomTechnicien = dtFieldData.Rows(0).Item("nom_tech")
@@ -726,7 +726,7 @@ Public Class clsMateriel
             Else
                 ' Same placeholder as for the verification date. sauver_ and sauverNouveau_
                 ' replace datePrestation with Now anyway before writing.
-                datePrestation = "30/12/1899"
+                datePrestation = #12/30/1899#
 
             End If
 

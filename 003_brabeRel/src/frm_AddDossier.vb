@@ -39,7 +39,7 @@ Public Class frm_AddDossier
         ' répertoire ou sera enregistré le fichier XML
         Dim PathChk As String = _
             System.IO.Path.GetDirectoryName( _
-            System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+            System.Reflection.Assembly.GetExecutingAssembly().Location)
         Dim di As New System.IO.DirectoryInfo(PathChk)
 
         Try
@@ -343,7 +343,7 @@ Public Class frm_AddDossier
         ' répertoire ou sera enregistré le fichier XML
         Dim PathChk As String = _
             System.IO.Path.GetDirectoryName( _
-            System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+            System.Reflection.Assembly.GetExecutingAssembly().Location)
         Dim di As New System.IO.DirectoryInfo(PathChk)
 
         'download du tiers

@@ -51,9 +51,9 @@ Public Class frm_Dossier
                 lbl_Statut.Text = "Validé"
         End Select
 
-        ' CDate("30/12/1899") marks "no date" here, so a status date equal to it shows as an empty
+        ' #12/30/1899# (30/12/1899) marks "no date" here, so a status date equal to it shows as an empty
         ' label instead of that placeholder date.
-        If (odossier.dateStatut <> CDate("30/12/1899")) Then
+        If (odossier.dateStatut <> #12/30/1899#) Then
             lbl_DateStatut.Text = odossier.dateStatut.ToString
         Else
             lbl_DateStatut.Text = ""
@@ -64,30 +64,30 @@ Public Class frm_Dossier
             chk_R4.Checked = True
             ' If r4 is set but a date equals the placeholder, that label keeps its designer text
             ' "N/A". If r4 is not set, the checkbox stays unchecked and both labels stay "N/A".
-            If oclient.dateN4 <> CDate("30/12/1899") Then
+            If oclient.dateN4 <> #12/30/1899# Then
                 lbl_DateN4.Text = Format(oclient.dateN4, "dd/MM/yyyy")
             End If
-            If oclient.dateQ4 <> CDate("30/12/1899") Then
+            If oclient.dateQ4 <> #12/30/1899# Then
                 lbl_DateQ4.Text = Format(oclient.dateQ4, "dd/MM/yyyy")
             End If
         End If
 
         If oclient.r5 = True Then
             chk_R5.Checked = True
-            If oclient.dateN5 <> CDate("30/12/1899") Then
+            If oclient.dateN5 <> #12/30/1899# Then
                 lbl_DateN5.Text = Format(oclient.dateN5, "dd/MM/yyyy")
             End If
-            If oclient.dateQ5 <> CDate("30/12/1899") Then
+            If oclient.dateQ5 <> #12/30/1899# Then
                 lbl_DateQ5.Text = Format(oclient.dateQ5, "dd/MM/yyyy")
             End If
         End If
 
         If oclient.r17 = True Then
             chk_R17.Checked = True
-            If oclient.dateN17 <> CDate("30/12/1899") Then
+            If oclient.dateN17 <> #12/30/1899# Then
                 lbl_DateN17.Text = Format(oclient.dateN17, "dd/MM/yyyy")
             End If
-            If oclient.dateQ17 <> CDate("30/12/1899") Then
+            If oclient.dateQ17 <> #12/30/1899# Then
                 lbl_DateQ17.Text = Format(oclient.dateQ17, "dd/MM/yyyy")
             End If
         End If
@@ -220,7 +220,7 @@ Public Class frm_Dossier
                 lbl_Statut.Text = "Validé"
         End Select
 
-        If (odossier.dateStatut <> CDate("30/12/1899")) Then
+        If (odossier.dateStatut <> #12/30/1899#) Then
             lbl_DateStatut.Text = odossier.dateStatut.ToString
         Else
             lbl_DateStatut.Text = ""
@@ -229,30 +229,30 @@ Public Class frm_Dossier
         ' Gestion de l'affichage des dates d'intervention
         If oclient.r4 = True Then
             chk_R4.Checked = True
-            If oclient.dateN4 <> CDate("30/12/1899") Then
+            If oclient.dateN4 <> #12/30/1899# Then
                 lbl_DateN4.Text = Format(oclient.dateN4, "dd/MM/yyyy")
             End If
-            If oclient.dateQ4 <> CDate("30/12/1899") Then
+            If oclient.dateQ4 <> #12/30/1899# Then
                 lbl_DateQ4.Text = Format(oclient.dateQ4, "dd/MM/yyyy")
             End If
         End If
 
         If oclient.r5 = True Then
             chk_R5.Checked = True
-            If oclient.dateN5 <> CDate("30/12/1899") Then
+            If oclient.dateN5 <> #12/30/1899# Then
                 lbl_DateN5.Text = Format(oclient.dateN5, "dd/MM/yyyy")
             End If
-            If oclient.dateQ5 <> CDate("30/12/1899") Then
+            If oclient.dateQ5 <> #12/30/1899# Then
                 lbl_DateQ5.Text = Format(oclient.dateQ5, "dd/MM/yyyy")
             End If
         End If
 
         If oclient.r17 = True Then
             chk_R17.Checked = True
-            If oclient.dateN17 <> CDate("30/12/1899") Then
+            If oclient.dateN17 <> #12/30/1899# Then
                 lbl_DateN17.Text = Format(oclient.dateN17, "dd/MM/yyyy")
             End If
-            If oclient.dateQ17 <> CDate("30/12/1899") Then
+            If oclient.dateQ17 <> #12/30/1899# Then
                 lbl_DateQ17.Text = Format(oclient.dateQ17, "dd/MM/yyyy")
             End If
         End If

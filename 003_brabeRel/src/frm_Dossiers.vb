@@ -121,7 +121,7 @@ Public Class frm_Dossiers
 
                         ' Rows whose status date equals this value get an empty Date cell instead
                         ' of a formatted date.
-                        If ds_dossiers.Tables(0).Rows(i)("date_statut") <> CDate("30/12/1899") Then
+                        If ds_dossiers.Tables(0).Rows(i)("date_statut") <> #12/30/1899# Then
                             row(4) = Format(ds_dossiers.Tables(0).Rows(i)("date_statut"), "dd/MM/yy")
                         End If
 

@@ -132,7 +132,7 @@ Public Class frm_Main
 
             Dim sql As String
             Dim path As String
-            path = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+            path = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
 
             Dim dir As New System.IO.DirectoryInfo(path)
 
@@ -692,7 +692,7 @@ Public Class frm_Main
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim path As String
-            path = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+            path = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
 
             Dim dir As New System.IO.DirectoryInfo(path)
 
@@ -708,7 +708,7 @@ Public Class frm_Main
             myCache.Add(New Uri(Serv.Url), "Basic", myCred)
             Serv.Credentials = myCache
 
-            Dim fi As New System.IO.FileInfo("braberel_bak.sdf")
+            Dim fi As New System.IO.FileInfo("\braberel_bak.sdf")
             Dim fs As System.IO.FileStream = fi.OpenRead()
             Dim count As Long = fs.Length
             Dim content() As Byte

@@ -16,7 +16,7 @@ Public Class frm_MaterielCSChkC
         Me.chk_PasTraversant.Checked = IIf(Me.lemateriellocal.CSPasTraversant, True, False)
         Me.chk_RobinetPurgeAir.Checked = IIf(Me.lemateriellocal.CSRobinetPurgeAir, True, False)
         Me.chk_RobinetVidange.Checked = IIf(Me.lemateriellocal.CSRobinetVidange, True, False)
-        Me.lst_TypeRaccord.Text = Me.lemateriellocal.CSRaccordAlimentation
+        Me.lst_TypeRaccord.SelectedIndex = Me.lst_TypeRaccord.FindString(Me.lemateriellocal.CSRaccordAlimentation & ":")
         Me.chk_Exterieur.Checked = IIf(Me.lemateriellocal.CSSitueExterieur, True, False)
         Me.chk_moins3mentree.Checked = IIf(Me.lemateriellocal.CSSitueMoins3m, True, False)
         Me.chk_Hauteur080a150.Checked = IIf(Me.lemateriellocal.CSHauteur080a150, True, False)

@@ -715,6 +715,8 @@ Public Class frm_Materiels
         ' Errors from here on are skipped. A failing query leaves the value list empty or partly
         ' filled, and the cursor is still reset.
         On Error Resume Next
+        ' The list may still be bound by populateComboBox from the previous filter.
+        Me.lst_Valeur.DataSource = Nothing
         Me.lst_Valeur.Items.Clear()
 
         Dim lemetier As New clsMetier
@@ -739,11 +741,11 @@ Public Class frm_Materiels
                 SQLCE.populateComboBox(Me.lst_Valeur, "select rtrim(lamarque) as laffichage, id_marque as lavaleur,lamarque from lst_marque order by lamarque")
             Case "Type"
                 If Trim(ledossier.codeMetier) = "" Or Trim(ledossier.codeMetier) = "TOUS" Then
-                    ' Types are limited to articles with xxx_pdaop=1. They are also limited by the
+                    ' Types are limited to articles with xxx_pdatyp=1. They are also limited by the
                     ' dossier trade condition, unless the dossier trade is empty or "TOUS".
-                    SQLCE.populateComboBox(Me.lst_Valeur, "select rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 order by art.art_lib")
+                    SQLCE.populateComboBox(Me.lst_Valeur, "select rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 order by art.art_lib")
                 Else
-                    SQLCE.populateComboBox(Me.lst_Valeur, "select rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & lemetier.getFarCode & " order by art.art_lib")
+                    SQLCE.populateComboBox(Me.lst_Valeur, "select rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 and " & lemetier.getFarCode & " order by art.art_lib")
                 End If
             Case "Métier"
                 SQLCE.populateComboBox(Me.lst_Valeur, "select rtrim(code_metier) as laffichage, 0 as lavaleur,code_metier from metiers order by code_metier desc")

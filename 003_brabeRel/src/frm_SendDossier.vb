@@ -58,9 +58,9 @@ Public Class frm_SendDossier
       cmdDELETE1.Parameters.Add(New SqlCeParameter("@codeadresse", "" & ledossier.codeAdresse))
       ' récupération du chemin actuel
       Dim chemin As String
-      ' The CodeBase of the running assembly gives the application folder. The temporary export
+      ' The Location of the running assembly gives the application folder. The temporary export
       ' files are written beside the executable.
-      chemin = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName().CodeBase)
+      chemin = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
       dirSQL = New DirectoryInfo(chemin)
       Dim mymetier As New clsMetier
       Dim serv_logaction As New clsServLogAction

@@ -61,7 +61,7 @@ Public Class frm_Splash
         Dim repapp As String
         Dim leFichier As String
 
-        repapp = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+        repapp = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         leFichier = repapp & "rapport.csv"
         File.Delete(leFichier)
         leFichier = repapp & "rapport.html"
@@ -155,7 +155,7 @@ Public Class frm_Splash
         On Error Resume Next
 
         ' efface les fichiers societe par precaution 
-        repapp = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase))
+        repapp = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly.Location))
         leFichier = repapp & "\rapport.csv"
 
         '**************************************************************************************

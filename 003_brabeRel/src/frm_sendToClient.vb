@@ -70,7 +70,7 @@ Public Class frm_SendToClient
 
         ' Both reports are written next to the executable under fixed names, so each send replaces
         ' the previous file.
-        repertoire = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase)
+        repertoire = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location)
 
         '#######################################
         ' on positionne le répertoire de travail
@@ -299,7 +299,7 @@ Public Class frm_SendToClient
 
         lcl_dataset = New DataSet
 
-        repertoire = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase)
+        repertoire = System.IO.Path.GetDirectoryName(Assembly.GetExecutingAssembly().Location)
 
         '#######################################
         ' on positionne le répertoire de travail

@@ -1,0 +1,294 @@
+Imports System.Data.SqlServerCe
+
+''' <summary>
+''' The equipment list of a dossier (frm_Materiels), and the screens that nothing opens (frm_Param,
+''' frm_SyntheseGlobale, frm_MaterielEALVO), on a database of their own.
+''' </summary>
+<Collection("db")>
+Public Class MaterielsListTests
+    Implements IDisposable
+
+    Private ReadOnly dossier As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+    Private ReadOnly idDossier As Long
+
+    Public Sub New()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
+        Directory.CreateDirectory(dossier)
+        SQLCE.connstrShared = "Data Source=" & Path.Combine(dossier, "braberel.sdf")
+        Assert.True(SQLCE.createDatabase())
+        SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
+        SQLCE.dbShared.Open()
+        SQLCE.populateDatabase()
+        executer("insert into tiers (pcf_code, pcf_rs) values ('MATL1', 'Client liste')")
+        executer("insert into adresses (adr_tbl, adr_code, adr_numero, adr_rs) values ('PCF', 'MATL1', 'A1', 'Site liste')")
+        executer("insert into dossiertech (codeclient, code_adresse, statut_dossier, code_metier) values ('MATL1', 'A1', 'OPENED', 'TOUS')")
+        idDossier = CLng(scalaire("select max(id_dossier) from dossiertech"))
+        ' num_ext, batiment, niveau, marque, type, verifie, raison_non_verif, site_rupture, year, cbar
+        materiel("3", "B", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2015, "CB0000000001")
+        materiel("1", "A", "1er étage", "Lumivex", "RIA25", 0, "Local fermé", "S2", 2010, "RIA-7")
+        materiel("2", "L'atelier", "RDC", "Ignifex", "EXE6", Nothing, Nothing, "S1", 2020, Nothing)
+        executer("insert into bvlinvent (codeclient, code_adresse, num_ext, type) values ('MATL1', 'A2', '9', 'EXP6')")
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            f.Dispose()
+        Next
+        SQLCE.dbShared.Close()
+        Directory.Delete(dossier, True)
+    End Sub
+
+    Private Sub executer(ByVal sql As String, ByVal ParamArray valeurs() As Object)
+        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
+        cmd.CommandText = sql
+        For i As Integer = 0 To valeurs.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, If(valeurs(i), DBNull.Value))
+        Next
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    Private Function scalaire(ByVal sql As String) As Object
+        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
+        cmd.CommandText = sql
+        Return cmd.ExecuteScalar()
+    End Function
+
+    Private Sub materiel(ByVal num As String, ByVal bat As String, ByVal niv As String, ByVal marque As String, ByVal type As String, ByVal verifie As Object, ByVal raison As String, ByVal rupture As String, ByVal annee As Integer, ByVal cbar As String)
+        executer("insert into bvlinvent (codeclient, code_adresse, num_ext, batiment, niveau, localisation, marque, type, verifie, raison_non_verif, site_rupture, mise_en_service, cbar, est_enfant) values ('MATL1', 'A1', @p0, @p1, @p2, 'Hall', @p3, @p4, @p5, @p6, @p7, @p8, @p9, 0)", num, bat, niv, marque, type, verifie, raison, rupture, annee, cbar)
+    End Sub
+
+    ' Opens the list as frm_Dossier does.
+    Private Function ouvrir() As frm_Materiels
+        Dim f As New frm_Materiels
+        f.afficher(idDossier, Nothing)
+        Application.DoEvents()
+        Return f
+    End Function
+
+    ' A control of a form, by name (the designer's fields are Friend).
+    Private Function ctl(Of T As Control)(ByVal f As Form, ByVal nom As String) As T
+        Return CType(f.Controls.Find(nom, True)(0), T)
+    End Function
+
+    ' A menu item of a form, by its text.
+    Private Function menu(ByVal f As Form, ByVal texte As String) As MenuItem
+        Return f.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem).Concat({m})).First(Function(m) m.Text = texte)
+    End Function
+
+    ' The N° column of the grid, top to bottom.
+    Private Function numeros(ByVal f As frm_Materiels) As String()
+        Dim dv As DataView = ctl(Of DataGrid)(f, "grid_Materiels").DataSource
+        Return dv.Cast(Of DataRowView).Select(Function(r) r("N°").ToString).ToArray()
+    End Function
+
+    ' Picks a choice by its text in a list, as a user does.
+    Private Sub choisir(ByVal cb As ComboBox, ByVal texte As String)
+        cb.SelectedIndex = cb.FindStringExact(texte)
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub Afficher_ListsTheSiteEquipment()
+        Dim f = ouvrir()
+        Assert.Equal({"3", "1", "2"}, numeros(f))
+        Assert.Equal("Client liste", ctl(Of Label)(f, "lbl_client").Text)
+    End Sub
+
+    <Theory>
+    <InlineData("Vérifié", "O", "3")>
+    <InlineData("Vérifié", "N", "1,2")>
+    <InlineData("Vérifié", "N ss justif", "2")>
+    <InlineData("Bâtiment", "A", "1")>
+    <InlineData("Niveau", "RDC", "3,2")>
+    <InlineData("Marque", "Lumivex", "1")>
+    <InlineData("Type", "RIA25", "1")>
+    <InlineData("Métier", "RIA", "1")>
+    <InlineData("Saut de page", "S1", "3,2")>
+    Public Sub Filtre_ShowsTheMatchingEquipment(ByVal filtre As String, ByVal valeur As String, ByVal attendus As String)
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), filtre)
+        choisir(ctl(Of ComboBox)(f, "lst_Valeur"), valeur)
+        Assert.Equal(attendus.Split(","c), numeros(f))
+    End Sub
+
+    <Theory>
+    <InlineData("N° ext", "1,2,3")>
+    <InlineData("Bâtiment", "1,3,2")>
+    <InlineData("Année", "1,3,2")>
+    Public Sub Tri_OrdersTheList(ByVal tri As String, ByVal attendus As String)
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_tri"), tri)
+        Assert.Equal(attendus.Split(","c), numeros(f))
+    End Sub
+
+    ' Enter looks any code up; a 12-character code is looked up as soon as it is typed. The screen
+    ' follows the item's type.
+    <Theory>
+    <InlineData("RIA-7", True, "frm_MaterielRIA")>
+    <InlineData("CB0000000001", False, "frm_Materiel")>
+    Public Sub CodeBarre_OpensTheScannedEquipment(ByVal code As String, ByVal entree As Boolean, ByVal ecran As String)
+        Dim f = ouvrir()
+        Dim cb = ctl(Of TextBox)(f, "TextBox1")
+        Using New MessageBoxes()
+            cb.Text = code
+            If entree Then GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(cb, {New KeyPressEventArgs(Chr(13))})
+            Application.DoEvents()
+        End Using
+        Assert.Equal("", cb.Text)
+        Dim fiche As Object = Application.OpenForms.Cast(Of Form).Last()
+        Assert.Equal(ecran, fiche.GetType().Name)
+        Assert.Equal(CLng(scalaire("select id_l_invent from bvlinvent where cbar='" & code & "'")), fiche.idMateriel)
+    End Sub
+
+    <Fact>
+    Public Sub Supprimer_DeletesTheCurrentRow()
+        Dim f = ouvrir()
+        ctl(Of DataGrid)(f, "grid_Materiels").CurrentRowIndex = 1
+        Using boxes As New MessageBoxes("Yes")
+            menu(f, "Supprimer").PerformClick()
+            Assert.Equal({"Etes-vous sûr de vouloir supprimer ?"}, boxes.Texts)
+        End Using
+        Assert.Equal({"3", "2"}, numeros(f))
+        Assert.Equal(0, CInt(scalaire("select count(*) from bvlinvent where codeclient='MATL1' and num_ext='1'")))
+    End Sub
+
+    <Fact>
+    Public Sub Actualiser_ShowsNewRowsUnderTheFilter()
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Niveau")
+        choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "RDC")
+        materiel("7", "C", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2021, Nothing)
+        materiel("8", "C", "Sous-sol", "Ignifex", "EXP6", 1, Nothing, "S1", 2021, Nothing)
+        ctl(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal({"3", "2", "7"}, numeros(f))
+    End Sub
+
+    <Fact>
+    Public Sub Reset_ClearsTheFilter()
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Bâtiment")
+        choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "A")
+        ctl(Of Button)(f, "lst_Reset").PerformClick()
+        Application.DoEvents()
+        Assert.Equal(0, ctl(Of ComboBox)(f, "lst_Valeur").Items.Count)
+        ctl(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal({"3", "1", "2"}, numeros(f))
+    End Sub
+
+    <Fact>
+    Public Sub Filtre_AnotherKindReplacesTheValues()
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Bâtiment")
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Vérifié")
+        Dim valeurs = ctl(Of ComboBox)(f, "lst_Valeur")
+        Assert.Equal({"O", "N", "N ss justif"}, valeurs.Items.Cast(Of Object).Select(Function(i) i.ToString).ToArray())
+        choisir(valeurs, "O")
+        Assert.Equal({"3"}, numeros(f))
+    End Sub
+
+    ' The dossier's trade limits the list to its articles' family.
+    <Fact>
+    Public Sub Afficher_DossierOfOneTrade_ListsOnlyThatTrade()
+        executer("update dossiertech set code_metier='EXT' where id_dossier=@p0", idDossier)
+        Assert.Equal({"3", "2"}, numeros(ouvrir()))
+    End Sub
+
+    ' A typed value works as a listed one, with its quote doubled in the SQL.
+    <Fact>
+    Public Sub Filtre_TypedValue_QuoteDoubled()
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Bâtiment")
+        ctl(Of ComboBox)(f, "lst_Valeur").Text = "L'atelier"
+        ctl(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal(" and rtrim(bv.batiment)='L''atelier'", f.filterstr_)
+        Assert.Equal({"2"}, numeros(f))
+    End Sub
+
+    ' The trade filter passes no WHERE fragment: the trade replaces the dossier's in the query.
+    <Fact>
+    Public Sub Filtre_Metier_UsesTheTradeCondition()
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Métier")
+        choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "EXT")
+        Assert.Equal(" ", f.filterstr_)
+        Assert.Equal("EXT", f.lemetier.codeMetier)
+        Assert.Equal({"3", "2"}, numeros(f))
+    End Sub
+
+    ' A filter with an empty value does not reload: the grid keeps its rows.
+    <Fact>
+    Public Sub Filtre_EmptyValue_KeepsTheRows()
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Marque")
+        choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "Lumivex")
+        ctl(Of ComboBox)(f, "lst_Valeur").Text = ""
+        ctl(Of Button)(f, "Button1").PerformClick()
+        Assert.Equal({"1"}, numeros(f))
+    End Sub
+
+    ' A new sort keeps the filter.
+    <Fact>
+    Public Sub Tri_KeepsTheFilter()
+        Dim f = ouvrir()
+        choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Niveau")
+        choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "RDC")
+        choisir(ctl(Of ComboBox)(f, "lst_tri"), "N° ext")
+        Assert.Equal("num_ext", f.orderby_)
+        Assert.Equal({"2", "3"}, numeros(f))
+    End Sub
+
+    <Fact>
+    Public Sub Supprimer_AnsweredNo_KeepsTheRow()
+        Dim f = ouvrir()
+        ctl(Of DataGrid)(f, "grid_Materiels").CurrentRowIndex = 1
+        Using New MessageBoxes("No")
+            menu(f, "Supprimer").PerformClick()
+        End Using
+        Assert.Equal({"3", "1", "2"}, numeros(f))
+    End Sub
+
+    <Fact>
+    Public Sub Param_ShowsThenSavesTheSettings()
+        executer("update paramtech set password='secret', onlycustomers='MATL1' where id_param=1")
+        Dim f As New frm_Param
+        f.Show()
+        Assert.Equal("secret", ctl(Of TextBox)(f, "fld_password").Text)
+        Assert.Equal("MATL1", ctl(Of TextBox)(f, "fld_onlycustomers").Text)
+        ctl(Of TextBox)(f, "fld_onlyToEmail").Text = " a@client.example "
+        ctl(Of CheckBox)(f, "chk_NoIntegration").Checked = True
+        menu(f, "Sauvegarder").PerformClick()
+        Assert.False(f.Visible)
+        Assert.Equal("a@client.example", scalaire("select onlytoemail from paramtech where id_param=1"))
+        Assert.True(CBool(scalaire("select no_integration from paramtech where id_param=1")))
+    End Sub
+
+    ' A restriction needs a password: nothing is saved without one.
+    <Fact>
+    Public Sub Param_RestrictionWithoutPassword_Refused()
+        Dim f As New frm_Param
+        f.Show()
+        ctl(Of TextBox)(f, "fld_onlycustomers").Text = "MATL1"
+        Using boxes As New MessageBoxes()
+            menu(f, "Sauvegarder").PerformClick()
+            Assert.Equal(1, boxes.Texts.Count)
+        End Using
+        Assert.True(f.Visible)
+        Assert.True(IsDBNull(scalaire("select onlycustomers from paramtech where id_param=1")))
+    End Sub
+
+    <Fact>
+    Public Sub SyntheseGlobale_ShowsOperationsCountsAndRemarks()
+        Dim id1 = CLng(scalaire("select id_l_invent from bvlinvent where cbar='RIA-7'"))
+        executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 2)", id1)
+        executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 3)", id1)
+        materiel("4", "B", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2015, Nothing)
+        executer("update bvlinvent set observations='Goupille absente' where codeclient='MATL1' and num_ext='4'")
+        Dim f As New frm_SyntheseGlobale
+        f.afficher("MATL1", "", Nothing)
+        Dim lignes = Function(nom As String) CType(ctl(Of DataGrid)(f, nom).DataSource, DataView).Cast(Of DataRowView).Select(Function(r) String.Join("|", r.Row.ItemArray)).ToArray()
+        Assert.Equal({"OPRIACTL|Contrôle RIA|5"}, lignes("grid_intervention"))
+        Assert.Equal({"EXP6|Extincteur poudre 6 kg|2"}, lignes("grid_materiels"))
+        Assert.Equal({"Goupille absente"}, lignes("grid_remarques"))
+    End Sub
+
+End Class
