@@ -9,7 +9,7 @@ Imports System.Reflection
 Public Class HeadOfficeFixture
     Implements IDisposable
 
-    Public Shared ReadOnly DataDir As String = Path.Combine(Path.GetTempPath(), "brabeRel-headoffice-tests")
+    Public Shared DataDir As String
     Private ReadOnly server As Process
 
     Public Sub New()
@@ -23,6 +23,7 @@ Public Class HeadOfficeFixture
         GetType(ConfigurationManager).GetField("configSystem", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing,
             Activator.CreateInstance(GetType(ConfigurationManager).Assembly.GetType("System.Configuration.ClientConfigurationSystem"), True))
         Dim url As New Uri(New servDownload.Download().Url)
+        DataDir = Path.Combine(Path.GetTempPath(), "brabeRel-headoffice-" & url.Port)
         If answers(url) Then Exit Sub
         If Directory.Exists(DataDir) Then Directory.Delete(DataDir, True)
         Dim exe As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs", "HeadOffice", "bin", "Debug", "net48", "HeadOffice.exe"))

@@ -21,6 +21,8 @@ Public Class SendToClientTests
 
     ' Two extinguishers and one lighting unit at address 001, and an EXT dossier for the address.
     Public Sub New()
+        ' The program's date literals ("30/12/1899") are written for the French device.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         SQLCE.connstrShared = "Data Source=\braberel.sdf"
         If Not SQLCE.checkExistingDatabase() Then SQLCE.createDatabase()
         SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
@@ -75,15 +77,18 @@ Public Class SendToClientTests
     ' The sending screen as "Transmettre au client" opens it on this test's dossier. Its mail
     ' component keeps the form's server name and is only sent to the receiver's port.
     Private Function envoi() As frm_SendToClient
-        Dim main As New frm_Main()
-        menu(main, "Dossiers").PerformClick()
-        Dim l As frm_Dossiers = Application.OpenForms.OfType(Of frm_Dossiers)().Last()
-        Dim grille As DataGrid = ctl(Of DataGrid)(l, "grid_Dossiers")
-        Dim vue As DataView = CType(grille.DataSource, DataView)
-        For i As Integer = 0 To vue.Count - 1
-            If vue(i)("Ref").ToString() = idDossier.ToString() Then grille.CurrentRowIndex = i
-        Next
-        menu(l, "Actions", "Transmettre au client").PerformClick()
+        Using boxes As New MessageBoxes()
+            Dim main As New frm_Main()
+            menu(main, "Dossiers").PerformClick()
+            Dim l As frm_Dossiers = Application.OpenForms.OfType(Of frm_Dossiers)().Last()
+            Dim grille As DataGrid = ctl(Of DataGrid)(l, "grid_Dossiers")
+            Dim vue As DataView = CType(grille.DataSource, DataView)
+            For i As Integer = 0 To vue.Count - 1
+                If vue(i)("Ref").ToString() = idDossier.ToString() Then grille.CurrentRowIndex = i
+            Next
+            menu(l, "Actions", "Transmettre au client").PerformClick()
+            Assert.Empty(boxes.Texts)
+        End Using
         Dim f As frm_SendToClient = Application.OpenForms.OfType(Of frm_SendToClient)().Last()
         Dim smtp As Dratalin.Email.Smtp = CType(f.GetType().GetProperty("Smtp1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Dratalin.Email.Smtp)
         smtp.Port = CType(receiver.LocalEndpoint, IPEndPoint).Port
@@ -119,7 +124,7 @@ Public Class SendToClientTests
                       "No matériel;Bâtiment;Niveau;Localisation;Marque;Mise en service;Type;VD/VQ;",
                       "EXT-001;Bât A;Niveau 0;Hall;Sicli;2019;Extincteur poudre 6 kg;2029;",
                       "EXT-002;Bât A;Niveau 1;Couloir;Desautel;2020;Extincteur eau 6 L;;"},
-                     message(1).Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries))
+                     message(1).Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries))
         Assert.EndsWith(String.Join(vbTab, {CLIENT, "001", OpenNETCF.Environment2.MachineName, "EXT", "SEND-RAP", "contact@sendcl.example"}),
                         File.ReadAllLines(Path.Combine(HeadOfficeFixture.DataDir, "logaction.log")).Last())
     End Sub

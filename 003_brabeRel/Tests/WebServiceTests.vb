@@ -16,6 +16,8 @@ Public Class WebServiceTests
     Private ReadOnly imei As String = OpenNETCF.Environment2.MachineName
 
     Public Sub New()
+        ' The program's date literals ("30/12/1899") are written for the French device.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         SQLCE.connstrShared = "Data Source=\braberel.sdf"
         If Not SQLCE.checkExistingDatabase() Then SQLCE.createDatabase()
         SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
@@ -165,13 +167,15 @@ Public Class WebServiceTests
             Assert.Empty(boxes.Texts)
         End Using
         Assert.Equal(1L, CLng(executer("select count(*) from dossiertech where codeclient=@p0 and code_adresse='001' and code_metier='EXT' and statut_dossier='PENDING'", LIBRE)))
-        ' the site's extinguishers, not its lighting unit nor the other address's equipment
-        Dim materiels As DataTable = siege("select bv.id_l_invent, bv.CBAR from dbo.dbo_spec06_bv_l_invent bv, dbo_articles art where bv.codeclient='" & LIBRE & "' and bv.code_adresse='001' and art.far_code='EXT' and bv.type=art.art_code order by bv.id_l_invent")
-        Assert.Equal(2, materiels.Rows.Count)
-        For Each r As DataRow In materiels.Rows
-            Assert.Equal(r("CBAR").ToString(), CStr(executer("select cbar from bvlinvent where id_l_invent=@p0 and codeclient=@p1", CLng(r("id_l_invent")), LIBRE)))
-        Next
-        Assert.Equal(2L, CLng(executer("select count(*) from bvlinvent where codeclient=@p0", LIBRE)))
+        ' the site's extinguishers with their bar codes, not its lighting unit nor the other address's equipment
+        Dim siegeCbar As DataTable = siege("select bv.CBAR from dbo.dbo_spec06_bv_l_invent bv, dbo_articles art where bv.codeclient='" & LIBRE & "' and bv.code_adresse='001' and art.far_code='EXT' and bv.type=art.art_code order by bv.CBAR")
+        Dim ds As New DataSet()
+        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
+        cmd.CommandText = "select cbar from bvlinvent where codeclient=@p0 order by cbar"
+        cmd.Parameters.AddWithValue("@p0", LIBRE)
+        Call New SqlCeDataAdapter(cmd).Fill(ds)
+        Assert.Equal(siegeCbar.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()).ToArray(), ds.Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()).ToArray())
+        Assert.Equal(2, siegeCbar.Rows.Count)
         Assert.StartsWith("False terminal " & imei, verrou("ISNOTLOCKED", LIBRE, AUTRE_PDA, "*"))
         Assert.EndsWith(vbTab & "GET-DOSSIER" & vbTab & "SUCCESS", derniereAction())
     End Sub

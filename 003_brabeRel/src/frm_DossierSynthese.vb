@@ -296,7 +296,7 @@ Public Class frm_DossierSynthese
     ''' A delivery or works file may be validated even when items are unverified and unjustified.
     ''' Otherwise Valider stays enabled only while that count is zero.
     ''' </summary>
-    Private Sub chk_livraison_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_livraison.CheckStateChanged
+    Private Sub chk_livraison_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_livraison.CheckedChanged
         If chk_livraison.Checked Then
             MenuItem4.Enabled = True
             lbl_NumBV.Text = "N°ARC ou n°BO"
@@ -330,7 +330,7 @@ Public Class frm_DossierSynthese
         Dim zedocref As String
         zedocref = fld_docref.Text
 
-        If chk_livraison.Checked = False Then
+        If chk_livraison.Checked = False And chk_intervention.Checked = False Then
             If (Len(Trim(fld_docref.Text)) <> 14) And (Len(Trim(fld_docref.Text)) <> 11) Then
                 MsgBox("Format de n°BV incorrect", MsgBoxStyle.Critical)
                 validateDocRef = False
@@ -345,7 +345,7 @@ Public Class frm_DossierSynthese
                 validateDocRef = True
             End If
         Else
-            ' si livraison cochée
+            ' si livraison ou intervention cochée
             fld_docref.Text = UCase(fld_docref.Text)
             zedocref = fld_docref.Text
             If Len(zedocref) < 7 Then
@@ -613,7 +613,7 @@ Public Class frm_DossierSynthese
     ''' Valider. That is why it comes first: the lines after it then set the ARC/BO labels and
     ''' enable Valider again.
     ''' </summary>
-    Private Sub chk_intervention_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_intervention.CheckStateChanged
+    Private Sub chk_intervention_CheckStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chk_intervention.CheckedChanged
         If chk_intervention.Checked Then
             chk_livraison.Checked = False
             MenuItem4.Enabled = True

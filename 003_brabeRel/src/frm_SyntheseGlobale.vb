@@ -223,8 +223,8 @@ Public Class frm_SyntheseGlobale
             If les_remarques.Tables(0).Rows.Count > 0 Then
                 For i = 0 To les_remarques.Tables(0).Rows.Count - 1
                     With les_remarques.Tables(0)
-                        ' Remarks that are empty or contain only spaces are skipped.
-                        If Trim(les_remarques.Tables(0).Rows(i)("observations")) <> "" Then
+                        ' Remarks that are null, empty or contain only spaces are skipped.
+                        If Trim(les_remarques.Tables(0).Rows(i)("observations").ToString) <> "" Then
                             nouvelle_ligne(0) = les_remarques.Tables(0).Rows(i)("observations")
                             mon_historique.Rows.Add(nouvelle_ligne)
                         End If

@@ -72,8 +72,6 @@ namespace HeadOffice
             {
                 if (!(n is XmlElement)) continue;
                 var e = (XmlElement)n;
-                if (e.HasAttribute("href"))
-                    e = (XmlElement)body.SelectSingleNode("*[@id='" + e.GetAttribute("href").Substring(1) + "']");
                 a.Add(e.GetAttribute("nil", "http://www.w3.org/2001/XMLSchema-instance") == "true" ? null : e.InnerText);
             }
             Console.WriteLine("POST " + call.LocalName + " (" + string.Join(", ", a.ConvertAll(s => s == null || s.Length < 200 ? s : s.Length + " chars")) + ")");
@@ -150,6 +148,7 @@ namespace HeadOffice
 
         // ISNOTLOCKED: False when another terminal holds the trade ("*": any trade) of this address, with who in info.
         // LOCK takes the trade's lock for this terminal, UNLOCK frees it; both answer False when another terminal holds it.
+        // info comes back as it came when there is no holder to tell.
         static bool LockCustomer(string action, string codeClient, string codeAdresse, string imei, ref string info, string codeMetier)
         {
             codeClient = codeClient.Trim(); codeAdresse = codeAdresse.Trim(); codeMetier = codeMetier.Trim();
@@ -163,7 +162,6 @@ namespace HeadOffice
                         return false;
                     }
             }
-            info = "";
             if (action == "LOCK")
                 Scalar("insert or replace into locks (codeclient, code_adresse, code_metier, imei, date_lock) values (@p0, @p1, @p2, @p3, @p4)",
                     codeClient, codeAdresse, codeMetier, imei, DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss"));

@@ -299,9 +299,9 @@ insert into dbo_ADRESSES (adr_tbl, adr_code, adr_numero, adr_rs, adr_rue, adr_co
  ('PCF', '41100001', '003', 'Boulangerie Martin', '1 impasse Vieille', '', '69003', 'Lyon', '', '', '', '', 'Ancien dépôt', 'Dépôt', '', 'Adresse n''existant plus', 1),
  ('PCF', '41100002', '001', 'Société Exemple', '1 rue des Lilas', 'Bâtiment A', '75001', 'Paris', '0100000000', '', '', 'site@client.example', 'Siège', 'Entrepôt', '', '', 0),
  ('PCF', '41100003', '001', 'Garage du Centre', '12 avenue Foch', '', '13001', 'Marseille', '0400000003', '', '', '', 'Atelier', 'Garage', '', '', 0);
-insert into dbo_spec06_bv_l_invent (id_l_invent, codeclient, code_adresse, num_ext, batiment, niveau, localisation, marque, mise_en_service, type, verifie, est_enfant, date_der_ver, nom_tech, CBAR) values
- (1001, '41100001', '001', '1', 'Magasin', 'RDC', 'Hall d''entrée', 'Ignifex', 2019, 'EXP6', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1001'),
- (1002, '41100001', '001', '2', 'Magasin', 'RDC', 'Cuisine', 'Ignifex', 2021, 'EXCO2', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1002'),
- (1003, '41100001', '001', '3', 'Magasin', 'RDC', 'Couloir', 'Lumivex', 2020, 'BAESEVAC', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1003'),
- (1004, '41100001', '002', '1', 'Fournil', 'Sous-sol', 'Couloir', 'Ignifex', 2018, 'EXE6', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1004'),
- (1005, '41100003', '001', '1', 'Atelier', 'RDC', 'Hall d''entrée', 'Ignifex', 2017, 'EXP6', 0, 0, '2023-06-12 00:00:00', 'Petit', 'CB1005');
+insert into dbo_spec06_bv_l_invent (id_l_invent, codeclient, code_adresse, num_ext, batiment, niveau, localisation, marque, mise_en_service, type, verifie, est_enfant, date_der_ver, nom_tech, CBAR, id_unique) values
+ (1001, '41100001', '001', '1', 'Magasin', 'RDC', 'Hall d''entrée', 'Ignifex', 2019, 'EXP6', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1001', 'L1001'),
+ (1002, '41100001', '001', '2', 'Magasin', 'RDC', 'Cuisine', 'Ignifex', 2021, 'EXCO2', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1002', 'L1002'),
+ (1003, '41100001', '001', '3', 'Magasin', 'RDC', 'Couloir', 'Lumivex', 2020, 'BAESEVAC', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1003', 'L1003'),
+ (1004, '41100001', '002', '1', 'Fournil', 'Sous-sol', 'Couloir', 'Ignifex', 2018, 'EXE6', 0, 0, '2023-03-02 00:00:00', 'Durand', 'CB1004', 'L1004'),
+ (1005, '41100003', '001', '1', 'Atelier', 'RDC', 'Hall d''entrée', 'Ignifex', 2017, 'EXP6', 0, 0, '2023-06-12 00:00:00', 'Petit', 'CB1005', 'L1005');
