@@ -22,5 +22,6 @@ case "${1:-start}" in
     if [ -n "${DISPLAY:-}" ]; then dotnet test brabeRel.sln --no-build; else xvfb-run -a dotnet test brabeRel.sln --no-build; fi ;;
   start)
     cd 003_brabeRel/src/bin/Debug/net48
-    if [ -n "${DISPLAY:-}" ]; then mono brabeRel.exe; else xvfb-run -a mono brabeRel.exe; fi ;;
+    # with no display, a screen the size of the handheld's, whose width the screens read
+    if [ -n "${DISPLAY:-}" ]; then mono brabeRel.exe; else xvfb-run -a -s "-screen 0 240x320x24" mono brabeRel.exe; fi ;;
 esac

@@ -175,6 +175,131 @@ Public Class MaterielsListTests
         Assert.Equal({"3", "1", "2"}, numeros(f))
     End Sub
 
+    ' The screens that nothing opens, created as their own code expects.
+    <Fact>
+    Public Sub Param_ShowsThenSavesTheSettings()
+        executer("update paramtech set password='secret', onlycustomers='MATL1' where id_param=1")
+        Dim f As New frm_Param
+        f.Show()
+        Assert.Equal("secret", ctl(Of TextBox)(f, "fld_password").Text)
+        Assert.Equal("MATL1", ctl(Of TextBox)(f, "fld_onlycustomers").Text)
+        ctl(Of TextBox)(f, "fld_onlyToEmail").Text = " a@client.example "
+        ctl(Of CheckBox)(f, "chk_NoIntegration").Checked = True
+        menu(f, "Sauvegarder").PerformClick()
+        Assert.False(f.Visible)
+        Assert.Equal("a@client.example", scalaire("select onlytoemail from paramtech where id_param=1"))
+        Assert.True(CBool(scalaire("select no_integration from paramtech where id_param=1")))
+    End Sub
+
+    <Fact>
+    Public Sub SyntheseGlobale_ShowsOperationsCountsAndRemarks()
+        Dim id1 = CLng(scalaire("select id_l_invent from bvlinvent where cbar='RIA-7'"))
+        executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 2)", id1)
+        executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 3)", id1)
+        materiel("4", "B", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2015, Nothing)
+        executer("update bvlinvent set observations='Goupille absente' where codeclient='MATL1' and num_ext='4'")
+        Dim f As New frm_SyntheseGlobale
+        Using boxes As New MessageBoxes()
+            f.afficher("MATL1", "", Nothing)
+            Assert.Empty(boxes.Texts)
+        End Using
+        Dim lignes = Function(nom As String) CType(ctl(Of DataGrid)(f, nom).DataSource, DataView).Cast(Of DataRowView).Select(Function(r) String.Join("|", r.Row.ItemArray)).ToArray()
+        Assert.Equal({"OPRIACTL|Contrôle RIA|5"}, lignes("grid_intervention"))
+        Assert.Equal({"EXP6|Extincteur poudre 6 kg|2"}, lignes("grid_materiels"))
+        Assert.Equal({"Goupille absente"}, lignes("grid_remarques"))
+    End Sub
+
+    ' Opens the EALVO screen from the list, as the trade screens are opened.
+    Private Function fiche(ByVal liste As frm_Materiels, ByVal cbar As String) As frm_MaterielEALVO
+        Dim f As New frm_MaterielEALVO
+        Dim id As Long = If(cbar Is Nothing, 0, CLng(scalaire("select id_l_invent from bvlinvent where cbar='" & cbar & "'")))
+        Using boxes As New MessageBoxes()
+            f.afficher(id, id = 0, "MATL1", "A1", liste, 0, idDossier, False, 0)
+            Application.DoEvents()
+            Assert.Empty(boxes.Texts)
+        End Using
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub EALVO_EditsAndSavesTheEquipment()
+        Dim liste = ouvrir()
+        Dim f = fiche(liste, "RIA-7")
+        Assert.Equal("1", ctl(Of TextBox)(f, "fld_numExt").Text)
+        Assert.Equal("RIA25", ctl(Of ComboBox)(f, "lst_Type").Text)
+        Assert.Equal("Local fermé", ctl(Of ComboBox)(f, "lst_raisonnonverifie").Text)
+        ctl(Of ComboBox)(f, "lst_Batiment").Text = "Z"
+        ctl(Of Button)(f, "but_sauver").PerformClick()
+        Assert.False(f.Visible)
+        Assert.Equal("Z", scalaire("select batiment from bvlinvent where cbar='RIA-7'"))
+        Assert.Equal({"3", "1", "2"}, numeros(liste))
+    End Sub
+
+    ' A new equipment gets no reason that the user did not choose.
+    <Fact>
+    Public Sub EALVO_New_InsertsTheEquipment()
+        Dim liste = ouvrir()
+        Dim f = fiche(liste, Nothing)
+        ctl(Of TextBox)(f, "fld_numExt").Text = "5"
+        ctl(Of ComboBox)(f, "lst_Type").Text = "EXE6:Extincteur eau 6 L"
+        ctl(Of Button)(f, "but_sauver").PerformClick()
+        Assert.Equal({"3", "1", "2", "5"}, numeros(liste))
+        Assert.Equal("EXE6", scalaire("select type from bvlinvent where codeclient='MATL1' and num_ext='5'"))
+        Assert.Equal("|", scalaire("select raison_non_verif+'|'+raison_devis from bvlinvent where codeclient='MATL1' and num_ext='5'"))
+    End Sub
+
+    <Fact>
+    Public Sub EALVO_AddsThenRemovesAnIntervention()
+        Dim f = fiche(ouvrir(), "RIA-7")
+        Dim grille = ctl(Of DataGrid)(f, "grid_intervention")
+        ctl(Of ComboBox)(f, "lst_articles").Text = "Contrôle RIA:OPRIACTL"
+        ctl(Of Button)(f, "but_Add").PerformClick()
+        Assert.Equal("OPRIACTL", CType(grille.DataSource, DataView)(0)("Code"))
+        Assert.Equal(1, CInt(scalaire("select quantity from intervention where art_code='OPRIACTL'")))
+        grille.CurrentRowIndex = 0
+        ctl(Of Button)(f, "but_del").PerformClick()
+        Assert.Equal(0, CType(grille.DataSource, DataView).Count)
+        Assert.Equal(0, CInt(scalaire("select count(*) from intervention")))
+    End Sub
+
+    <Fact>
+    Public Sub EALVO_SubComponent_OpensANewChildScreen()
+        Dim f = fiche(ouvrir(), "RIA-7")
+        Using New MessageBoxes()
+            menu(f, "Créer un sous-composant").PerformClick()
+        End Using
+        Assert.True(f.fenNewComposant.Visible)
+        Assert.True(f.fenNewComposant.estEnfant)
+        Assert.Equal(f.lemateriel.idLInvent, f.fenNewComposant.idMaterielParent)
+    End Sub
+
+    ' "Valider + Nouveau" saves, then leaves the screen ready for the next new equipment.
+    <Fact>
+    Public Sub EALVO_SaveAndNew_ChainsToANewOne()
+        Dim liste = ouvrir()
+        Dim f = fiche(liste, Nothing)
+        ctl(Of TextBox)(f, "fld_numExt").Text = "5"
+        ctl(Of ComboBox)(f, "lst_Type").Text = "EXE6"
+        Using boxes As New MessageBoxes()
+            ctl(Of Button)(f, "Button2").PerformClick()
+            Assert.Equal({"Matériel enregistré"}, boxes.Texts)
+        End Using
+        Assert.True(f.newMateriel)
+        Assert.Equal("", ctl(Of TextBox)(f, "fld_numExt").Text)
+        Assert.Equal(1, CInt(scalaire("select count(*) from bvlinvent where codeclient='MATL1' and num_ext='5'")))
+    End Sub
+
+    ' The rules the list's jobs rest on: the trade condition, the filters' SQL, the sort, the delete
+    ' answer; then the refusals of the other screens.
+
+    ' The dossier's trade limits the list to its articles' family.
+    <Fact>
+    Public Sub Afficher_DossierOfOneTrade_ListsOnlyThatTrade()
+        executer("update dossiertech set code_metier='EXT' where id_dossier=@p0", idDossier)
+        Assert.Equal({"3", "2"}, numeros(ouvrir()))
+    End Sub
+
+    ' Another kind of filter replaces the values, even after a list bound to a query.
     <Fact>
     Public Sub Filtre_AnotherKindReplacesTheValues()
         Dim f = ouvrir()
@@ -184,13 +309,6 @@ Public Class MaterielsListTests
         Assert.Equal({"O", "N", "N ss justif"}, valeurs.Items.Cast(Of Object).Select(Function(i) i.ToString).ToArray())
         choisir(valeurs, "O")
         Assert.Equal({"3"}, numeros(f))
-    End Sub
-
-    ' The dossier's trade limits the list to its articles' family.
-    <Fact>
-    Public Sub Afficher_DossierOfOneTrade_ListsOnlyThatTrade()
-        executer("update dossiertech set code_metier='EXT' where id_dossier=@p0", idDossier)
-        Assert.Equal({"3", "2"}, numeros(ouvrir()))
     End Sub
 
     ' A typed value works as a listed one, with its quote doubled in the SQL.
@@ -247,21 +365,6 @@ Public Class MaterielsListTests
         Assert.Equal({"3", "1", "2"}, numeros(f))
     End Sub
 
-    <Fact>
-    Public Sub Param_ShowsThenSavesTheSettings()
-        executer("update paramtech set password='secret', onlycustomers='MATL1' where id_param=1")
-        Dim f As New frm_Param
-        f.Show()
-        Assert.Equal("secret", ctl(Of TextBox)(f, "fld_password").Text)
-        Assert.Equal("MATL1", ctl(Of TextBox)(f, "fld_onlycustomers").Text)
-        ctl(Of TextBox)(f, "fld_onlyToEmail").Text = " a@client.example "
-        ctl(Of CheckBox)(f, "chk_NoIntegration").Checked = True
-        menu(f, "Sauvegarder").PerformClick()
-        Assert.False(f.Visible)
-        Assert.Equal("a@client.example", scalaire("select onlytoemail from paramtech where id_param=1"))
-        Assert.True(CBool(scalaire("select no_integration from paramtech where id_param=1")))
-    End Sub
-
     ' A restriction needs a password: nothing is saved without one.
     <Fact>
     Public Sub Param_RestrictionWithoutPassword_Refused()
@@ -276,60 +379,6 @@ Public Class MaterielsListTests
         Assert.True(IsDBNull(scalaire("select onlycustomers from paramtech where id_param=1")))
     End Sub
 
-    <Fact>
-    Public Sub SyntheseGlobale_ShowsOperationsCountsAndRemarks()
-        Dim id1 = CLng(scalaire("select id_l_invent from bvlinvent where cbar='RIA-7'"))
-        executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 2)", id1)
-        executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 3)", id1)
-        materiel("4", "B", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2015, Nothing)
-        executer("update bvlinvent set observations='Goupille absente' where codeclient='MATL1' and num_ext='4'")
-        Dim f As New frm_SyntheseGlobale
-        Using boxes As New MessageBoxes()
-            f.afficher("MATL1", "", Nothing)
-            Assert.Empty(boxes.Texts)
-        End Using
-        Dim lignes = Function(nom As String) CType(ctl(Of DataGrid)(f, nom).DataSource, DataView).Cast(Of DataRowView).Select(Function(r) String.Join("|", r.Row.ItemArray)).ToArray()
-        Assert.Equal({"OPRIACTL|Contrôle RIA|5"}, lignes("grid_intervention"))
-        Assert.Equal({"EXP6|Extincteur poudre 6 kg|2"}, lignes("grid_materiels"))
-        Assert.Equal({"Goupille absente"}, lignes("grid_remarques"))
-    End Sub
-
-    ' Opens the EALVO screen from the list, as the trade screens are opened.
-    Private Function fiche(ByVal liste As frm_Materiels, ByVal cbar As String) As frm_MaterielEALVO
-        Dim f As New frm_MaterielEALVO
-        Dim id As Long = If(cbar Is Nothing, 0, CLng(scalaire("select id_l_invent from bvlinvent where cbar='" & cbar & "'")))
-        Using boxes As New MessageBoxes()
-            f.afficher(id, id = 0, "MATL1", "A1", liste, 0, idDossier, False, 0)
-            Application.DoEvents()
-            Assert.Empty(boxes.Texts)
-        End Using
-        Return f
-    End Function
-
-    <Fact>
-    Public Sub EALVO_EditsAndSavesTheEquipment()
-        Dim liste = ouvrir()
-        Dim f = fiche(liste, "RIA-7")
-        Assert.Equal("1", ctl(Of TextBox)(f, "fld_numExt").Text)
-        Assert.Equal("RIA25", ctl(Of ComboBox)(f, "lst_Type").Text)
-        ctl(Of ComboBox)(f, "lst_Batiment").Text = "Z"
-        ctl(Of Button)(f, "but_sauver").PerformClick()
-        Assert.False(f.Visible)
-        Assert.Equal("Z", scalaire("select batiment from bvlinvent where cbar='RIA-7'"))
-        Assert.Equal({"3", "1", "2"}, numeros(liste))
-    End Sub
-
-    <Fact>
-    Public Sub EALVO_New_InsertsTheEquipment()
-        Dim liste = ouvrir()
-        Dim f = fiche(liste, Nothing)
-        ctl(Of TextBox)(f, "fld_numExt").Text = "5"
-        ctl(Of ComboBox)(f, "lst_Type").Text = "EXE6:Extincteur eau 6 L"
-        ctl(Of Button)(f, "but_sauver").PerformClick()
-        Assert.Equal({"3", "1", "2", "5"}, numeros(liste))
-        Assert.Equal("EXE6", scalaire("select type from bvlinvent where codeclient='MATL1' and num_ext='5'"))
-    End Sub
-
     ' Without a type nothing is saved.
     <Fact>
     Public Sub EALVO_NoType_Refused()
@@ -339,47 +388,6 @@ Public Class MaterielsListTests
             Assert.Equal({"Type obligatoire"}, boxes.Texts)
         End Using
         Assert.True(f.Visible)
-    End Sub
-
-    <Fact>
-    Public Sub EALVO_AddsThenRemovesAnIntervention()
-        Dim f = fiche(ouvrir(), "RIA-7")
-        Dim grille = ctl(Of DataGrid)(f, "grid_intervention")
-        ctl(Of ComboBox)(f, "lst_articles").Text = "Contrôle RIA:OPRIACTL"
-        ctl(Of Button)(f, "but_Add").PerformClick()
-        Assert.Equal("OPRIACTL", CType(grille.DataSource, DataView)(0)("Code"))
-        Assert.Equal(1, CInt(scalaire("select quantity from intervention where art_code='OPRIACTL'")))
-        grille.CurrentRowIndex = 0
-        ctl(Of Button)(f, "but_del").PerformClick()
-        Assert.Equal(0, CType(grille.DataSource, DataView).Count)
-        Assert.Equal(0, CInt(scalaire("select count(*) from intervention")))
-    End Sub
-
-    <Fact>
-    Public Sub EALVO_SubComponent_OpensANewChildScreen()
-        Dim f = fiche(ouvrir(), "RIA-7")
-        Using New MessageBoxes()
-            menu(f, "Créer un sous-composant").PerformClick()
-        End Using
-        Assert.True(f.fenNewComposant.Visible)
-        Assert.True(f.fenNewComposant.estEnfant)
-        Assert.Equal(f.lemateriel.idLInvent, f.fenNewComposant.idMaterielParent)
-    End Sub
-
-    ' "Valider + Nouveau" saves, then leaves the screen ready for the next new equipment.
-    <Fact>
-    Public Sub EALVO_SaveAndNew_ChainsToANewOne()
-        Dim liste = ouvrir()
-        Dim f = fiche(liste, Nothing)
-        ctl(Of TextBox)(f, "fld_numExt").Text = "5"
-        ctl(Of ComboBox)(f, "lst_Type").Text = "EXE6"
-        Using boxes As New MessageBoxes()
-            ctl(Of Button)(f, "Button2").PerformClick()
-            Assert.Equal({"Matériel enregistré"}, boxes.Texts)
-        End Using
-        Assert.True(f.newMateriel)
-        Assert.Equal("", ctl(Of TextBox)(f, "fld_numExt").Text)
-        Assert.Equal(1, CInt(scalaire("select count(*) from bvlinvent where codeclient='MATL1' and num_ext='5'")))
     End Sub
 
 End Class

@@ -182,9 +182,13 @@ Public Class frm_MaterielEALVO
         initCategorieType()
         SQLCE.populateComboBox(Me.lst_raisonnonverifie, "select rtrim(laraison) as laffichage, id_raison as lavaleur from lst_raison order by laraison")
         Me.lst_raisonnonverifie.DropDownStyle = ComboBoxStyle.DropDown
-        SQLCE.populateComboBox(Me.lst_RaisonDevis, "select rtrim(libelle) as laffichage, id_libelle as lavaleur from lst_libelle where code_liste='RESDEV' order by libelle")
-        ' DropDownList limits the quote reason to values from the RESDEV list.
+        ' DropDownList limits the quote reason to values from the RESDEV list. It is set before the
+        ' list is bound: a list bound first keeps its first row under Mono.
         Me.lst_RaisonDevis.DropDownStyle = ComboBoxStyle.DropDownList
+        SQLCE.populateComboBox(Me.lst_RaisonDevis, "select rtrim(libelle) as laffichage, id_libelle as lavaleur from lst_libelle where code_liste='RESDEV' order by libelle")
+        ' Binding selects the first row: no reason is chosen until the user or the stored value picks one.
+        Me.lst_raisonnonverifie.SelectedIndex = -1
+        Me.lst_RaisonDevis.SelectedIndex = -1
         Dim code_metier As String
         Dim amany As clsMetier
         amany = New clsMetier
