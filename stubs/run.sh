@@ -7,6 +7,8 @@
 set -euo pipefail
 cd "$(dirname "$0")/.."
 export MONO_IOMAP=all
+# The program was written for French handhelds: its date texts are read in the French culture.
+export LANG=fr_FR.UTF-8 DOTNET_CLI_UI_LANGUAGE=en
 grep -q "updates.example" /etc/hosts || echo "127.0.0.1 updates.example downloads.example mail.sender.example" >> /etc/hosts
 dotnet build brabeRel.sln -nologo -v q
 data=${BRABEREL_STUBS_DATA:-/tmp/brabeRel-stubs}

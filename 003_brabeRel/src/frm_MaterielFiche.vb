@@ -150,6 +150,7 @@ Public Class frm_MaterielFiche
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(240, 400)
         Me.ControlBox = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Menu = mainMenu1
         Me.ResumeLayout(False)
     End Sub
@@ -221,6 +222,8 @@ Public Class frm_MaterielFiche
             End If
             init_()
             afficher_materiel()
+            ' At the top left and no taller than the screen, as on the handheld: the rest scrolls.
+            Me.Height = Math.Min(Me.Height, Screen.PrimaryScreen.WorkingArea.Height)
             Me.Show()
             fld_CBar.Focus()
         Catch ex As Exception
