@@ -225,6 +225,7 @@ Public Class TradeScreensTests
         End Using
         Assert.Equal(2L, CLng(executer("select count(*) from bvlinvent where codeclient=@p0 and localisation='Quai' and num_ext in ('R2','R3')", CLIENT)))
     End Sub
+
     ' SDH keeps its central unit's reference, technology, controls and natural air and smoke.
     <Fact>
     Public Sub SDH_OpenEditValider_SavesItsOwnFields()
