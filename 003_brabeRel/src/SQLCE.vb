@@ -149,10 +149,13 @@ Public Module SQLCE
     ''' <summary>
     ''' Rows of a query giving laffichage (shown) and lavaleur (value) as list items.
     ''' </summary>
-    Private Function listeItems(ByVal sql As String) As ArrayList
+    Private Function listeItems(ByVal sql As String, ByVal valeurs() As Object) As ArrayList
         Dim ds As New DataSet
         Dim cmd As SqlCeCommand = dbShared.CreateCommand
         cmd.CommandText = sql
+        For i As Integer = 0 To valeurs.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, valeurs(i))
+        Next
         Dim da As New SqlCeDataAdapter(cmd)
         da.Fill(ds)
         Dim liste As New ArrayList
@@ -165,11 +168,12 @@ Public Module SQLCE
     End Function
 
     ''' <summary>
-    ''' Binds the combo to the query's rows, so Text shows laffichage and SelectedValue gives
-    ''' lavaleur. Any earlier content is replaced.
+    ''' Binds the combo to the query's rows (values @p0, @p1... in the query), so Text shows
+    ''' laffichage and SelectedValue gives lavaleur. Any earlier content is replaced; binding
+    ''' selects the first row, whose SelectedIndexChanged handlers run (frm_AddDossier's rely on it).
     ''' </summary>
-    Public Sub populateComboBox(ByVal cb As ComboBox, ByVal sql As String)
-        Dim liste As ArrayList = listeItems(sql)
+    Public Sub populateComboBox(ByVal cb As ComboBox, ByVal sql As String, ByVal ParamArray valeurs() As Object)
+        Dim liste As ArrayList = listeItems(sql, valeurs)
         cb.DataSource = Nothing
         cb.Items.Clear()
         cb.DisplayMember = "Text"
@@ -182,7 +186,7 @@ Public Module SQLCE
     ''' one list.
     ''' </summary>
     Public Sub populateComboBoxManual(ByVal cb As ComboBox, ByVal sql As String)
-        Dim liste As ArrayList = listeItems(sql)
+        Dim liste As ArrayList = listeItems(sql, New Object() {})
         If cb.DataSource IsNot Nothing Then cb.DataSource = Nothing
         For Each item As MyListItem In liste
             cb.Items.Add(item)
@@ -194,7 +198,7 @@ Public Module SQLCE
     ''' </summary>
     Public Sub populateListView(ByVal lv As ListView, ByVal sql As String)
         lv.Items.Clear()
-        For Each item As MyListItem In listeItems(sql)
+        For Each item As MyListItem In listeItems(sql, New Object() {})
             Dim lvi As New ListViewItem(item.Text)
             lvi.Tag = item.Value
             lv.Items.Add(lvi)

@@ -209,9 +209,13 @@ Public Class frm_MaterielCS
         SQLCE.populateComboBox(lst_raisonnonverifie, "select rtrim(laraison) as laffichage, id_raison as lavaleur from lst_raison order by laraison")
         lst_raisonnonverifie.DropDownStyle = ComboBoxStyle.DropDown
 
-        SQLCE.populateComboBox(lst_RaisonDevis, "select rtrim(libelle) as laffichage, id_libelle as lavaleur from lst_libelle where code_liste='RESDEV' order by libelle")
-        ' DropDownList limits the quote reason to entries of the RESDEV list.
+        ' DropDownList limits the quote reason to entries of the RESDEV list. It is set before the
+        ' list is bound: under Mono, setting it after picks the first row.
         lst_RaisonDevis.DropDownStyle = ComboBoxStyle.DropDownList
+        SQLCE.populateComboBox(lst_RaisonDevis, "select rtrim(libelle) as laffichage, id_libelle as lavaleur from lst_libelle where code_liste='RESDEV' order by libelle")
+        ' Binding selects the first row: no reason is chosen until the user or the stored value picks one.
+        lst_raisonnonverifie.SelectedIndex = -1
+        lst_RaisonDevis.SelectedIndex = -1
 
         initCategorieType()
 
