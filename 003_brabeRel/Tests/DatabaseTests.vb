@@ -3,37 +3,14 @@ Imports System.Data.SqlServerCe
 ''' <summary>
 ''' The local database on a file of its own in a temporary folder.
 ''' </summary>
-<Collection("db")>
 Public Class DatabaseTests
     Implements IDisposable
 
-    Private ReadOnly dossier As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-
-    Public Sub New()
-        ' The program's date literals ("30/12/1899") are written for the French device.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
-        Directory.CreateDirectory(dossier)
-        SQLCE.connstrShared = "Data Source=" & Path.Combine(dossier, "braberel.sdf")
-    End Sub
+    Private ReadOnly dossier As String = baseTemporaire()
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If SQLCE.dbShared IsNot Nothing Then SQLCE.dbShared.Close()
-        Directory.Delete(dossier, True)
+        fermer(dossier)
     End Sub
-
-    ' Creates the database as the first start does, opens it and loads the sample rows.
-    Private Sub baseExemple()
-        Assert.True(SQLCE.createDatabase())
-        SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
-        SQLCE.dbShared.Open()
-        SQLCE.populateDatabase()
-    End Sub
-
-    Private Function scalaire(ByVal sql As String) As Object
-        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
-        cmd.CommandText = sql
-        Return cmd.ExecuteScalar()
-    End Function
 
     <Fact>
     Public Sub CreateDatabase_FirstStart_HasTheSettingsRow()
@@ -42,14 +19,14 @@ Public Class DatabaseTests
         Assert.True(SQLCE.checkExistingDatabase())
         SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
         SQLCE.dbShared.Open()
-        Assert.Equal(1L, CLng(scalaire("select count(*) from paramtech where id_param=1")))
+        Assert.Equal(1L, CLng(executer("select count(*) from paramtech where id_param=1")))
         Assert.Equal(0, SQLCE.getIDSociete())
-        Assert.Equal(0L, CLng(scalaire("select count(*) from dossiertech")))
+        Assert.Equal(0L, CLng(executer("select count(*) from dossiertech")))
     End Sub
 
     <Fact>
     Public Sub PopulateComboBox_ShowsLaffichageAndGivesLavaleur()
-        baseExemple()
+        ouvrirBase()
         Using f As New Form()
             Dim cb As New ComboBox()
             f.Controls.Add(cb)
@@ -62,7 +39,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub PopulateComboBoxManual_AddsAfterWhatIsThere()
-        baseExemple()
+        ouvrirBase()
         Dim cb As New ComboBox()
         SQLCE.populateComboBoxManual(cb, "select distinct rtrim(localisation) as laffichage, 0 as lavaleur,localisation from bvlinvent where codeclient='41100002' and code_adresse='001' order by localisation")
         SQLCE.populateComboBoxManual(cb, "select rtrim(libelle) as laffichage, 0 as lavaleur from lst_libelle where rtrim(code_liste)='LOC' order by libelle")
@@ -71,7 +48,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub Dossier_SavedThenLoaded()
-        baseExemple()
+        ouvrirBase()
         Dim d As New clsDossier()
         Assert.True(d.charger(1))
         Assert.Equal("41100002", d.codeClient)
@@ -93,7 +70,7 @@ Public Class DatabaseTests
 
     <Fact>
     Public Sub Materiel_NewThenSavedThenLoaded()
-        baseExemple()
+        ouvrirBase()
         Dim m As New clsMateriel()
         m.codeClient = "41100002"
         m.codeAdresse = "001"
@@ -124,7 +101,7 @@ Public Class DatabaseTests
     ' A flag saved as -1 counts as verifie=1; the trade's sql_metier keeps its own articles only.
     <Fact>
     Public Sub Adresse_CountsAndResetsItsEquipment()
-        baseExemple()
+        ouvrirBase()
         Dim a As New clsAdresse()
         Assert.True(a.charger("41100002", "001"))
         Assert.Equal("Paris", a.ville)
@@ -148,14 +125,14 @@ Public Class DatabaseTests
         Call New SqlCeEngine(SQLCE.connstrShared).CreateDatabase()
         SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
         SQLCE.dbShared.Open()
-        scalaire("CREATE TABLE paramtech (id_param int NOT NULL PRIMARY KEY, idsociete int, majbase datetime)")
-        scalaire("INSERT INTO paramtech (id_param, idsociete) VALUES (1, 3)")
+        executer("CREATE TABLE paramtech (id_param int NOT NULL PRIMARY KEY, idsociete int, majbase datetime)")
+        executer("INSERT INTO paramtech (id_param, idsociete) VALUES (1, 3)")
 
         SQLCE.updateDatabaseStructure()
 
-        Assert.Equal("", scalaire("select coalesce(onlytoemail, '') from paramtech where id_param=1"))
+        Assert.Equal("", executer("select coalesce(onlytoemail, '') from paramtech where id_param=1"))
         Assert.Equal(3, SQLCE.getIDSociete())
-        Assert.Equal(0L, CLng(scalaire("select count(*) from bvlinvent")))
+        Assert.Equal(0L, CLng(executer("select count(*) from bvlinvent")))
         SQLCE.updateDatabaseStructure()
     End Sub
 

@@ -1,4 +1,3 @@
-Imports System.Data.SqlServerCe
 Imports System.Reflection
 
 ''' <summary>
@@ -6,26 +5,18 @@ Imports System.Reflection
 ''' list, a dossier, its client, address, equipment list, synthesis and site qualification, on a
 ''' database of their own.
 ''' </summary>
-<Collection("db")>
 Public Class DossierScreensTests
     Implements IDisposable
 
     Private Const CLIENT As String = "DOSSCR01"
-    Private ReadOnly base As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+    Private ReadOnly base As String = baseTemporaire()
     Private ReadOnly idDossier, sansRaison As Long
 
     ' A client with one address, four pieces of equipment (three extinguishers: verified,
     ' unverified with a reason, unverified without; one lighting unit), three interventions and a
     ' PENDING extinguisher dossier.
     Public Sub New()
-        ' this machine's culture, not the device's French one
-        Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.InvariantCulture
-        Directory.CreateDirectory(base)
-        SQLCE.connstrShared = "Data Source=" & Path.Combine(base, "braberel.sdf")
-        Assert.True(SQLCE.createDatabase())
-        SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
-        SQLCE.dbShared.Open()
-        SQLCE.populateDatabase()
+        ouvrirBase()
         executer("insert into tiers (pcf_code, pcf_rs, pcf_rue, pcf_comp, pcf_cp, pcf_ville, pcf_tel1, pcf_email, xxx_41r4, xxx_45r5, xxx_42dr4) values (@p0, 'Dossiers Essai', '2 rue du Test', 'BP 7', '69001', 'Lyon', '0400000000', 'essai@client.example', 1, 0, @p1)", CLIENT, New Date(2024, 2, 1))
         executer("insert into adresses (adr_tbl, adr_code, adr_numero, adr_rs, adr_rue, adr_cp, adr_ville, adr_title, adr_rs2, adr_memo) values ('PCF', @p0, '001', 'Dossiers Essai', '5 quai du Site', '69002', 'Lyon', 'Usine', 'Atelier Nord', 'Clé à l''accueil')", CLIENT)
         Dim m1 As Long = materiel("EXP6", 1, "", "Goupille changée")
@@ -35,26 +26,12 @@ Public Class DossierScreensTests
         For Each i In {New Object() {m1, "OPEXTVER", 1}, New Object() {m1, "OPEXTREC", 2}, New Object() {m4, "OPBAESCTL", 1}}
             executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, @p1, @p2)", i)
         Next
-        executer("insert into dossiertech (codeclient, code_adresse, statut_dossier, date_statut, code_metier, code_docref) values (@p0, '001', 'PENDING', @p1, 'EXT', '')", CLIENT, New Date(2024, 5, 2, 10, 0, 0))
-        idDossier = CLng(executer("select max(id_dossier) from dossiertech"))
+        idDossier = nouveauDossier(CLIENT, "001", "PENDING", New Date(2024, 5, 2, 10, 0, 0), "EXT")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        SQLCE.dbShared.Close()
-        Directory.Delete(base, True)
+        fermer(base)
     End Sub
-
-    Private Function executer(ByVal sql As String, ByVal ParamArray valeurs() As Object) As Object
-        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
-        cmd.CommandText = sql
-        For i As Integer = 0 To valeurs.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, valeurs(i))
-        Next
-        Return cmd.ExecuteScalar()
-    End Function
 
     Private Function materiel(ByVal type As String, ByVal verifie As Integer, ByVal raison As String, ByVal observations As String) As Long
         executer("insert into bvlinvent (codeclient, code_adresse, type, verifie, raison_non_verif, observations, est_enfant, date_der_ver) values (@p0, '001', @p1, @p2, @p3, @p4, 0, @p5)", CLIENT, type, verifie, raison, observations, New Date(2024, 3, 1))
@@ -66,44 +43,10 @@ Public Class DossierScreensTests
         Assert.True(charge.charger(idDossier))
     End Function
 
-    ' The screens' controls are Friend to the program: found by the names the designer gives them.
-    Private Shared Function ctl(Of T As Control)(ByVal f As Form, ByVal nom As String) As T
-        Return CType(f.Controls.Find(nom, True)(0), T)
-    End Function
-
-    Private Shared Function textes(ByVal f As Form, ByVal ParamArray noms() As String) As String()
-        Return noms.Select(Function(n) ctl(Of Control)(f, n).Text).ToArray()
-    End Function
-
-    ' The menu item reached through these captions.
-    Private Shared Function menu(ByVal f As Form, ByVal ParamArray chemin() As String) As MenuItem
-        Dim m As Menu = f.Menu
-        For Each texte In chemin
-            m = m.MenuItems.Cast(Of MenuItem)().First(Function(x) x.Text = texte)
-        Next
-        Return CType(m, MenuItem)
-    End Function
-
     ' A tap on a link label or a check box.
     Private Shared Sub taper(ByVal f As Form, ByVal nom As String)
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl(Of Control)(f, nom), {EventArgs.Empty})
     End Sub
-
-    Private Shared Function ouverte(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
-    End Function
-
-    ' The list of dossiers as the main screen's "Dossiers" menu opens it, on this test's dossier.
-    Private Function liste() As frm_Dossiers
-        menu(New frm_Main(), "Dossiers").PerformClick()
-        Dim l As frm_Dossiers = ouverte(Of frm_Dossiers)()
-        Dim grille As DataGrid = ctl(Of DataGrid)(l, "grid_Dossiers")
-        Dim vue As DataView = CType(grille.DataSource, DataView)
-        For i As Integer = 0 To vue.Count - 1
-            If vue(i)("Ref").ToString() = idDossier.ToString() Then grille.CurrentRowIndex = i
-        Next
-        Return l
-    End Function
 
     ' The list's row of this test's dossier: client, address, status, date, trade.
     Private Function ligne(ByVal l As frm_Dossiers) As String
@@ -113,7 +56,7 @@ Public Class DossierScreensTests
 
     ' The dossier screen as Accéder opens it (a PENDING dossier also opens its qualification).
     Private Function dossier() As frm_Dossier
-        menu(liste(), "Actions", "Accéder").PerformClick()
+        menu(listeDossiers(idDossier), "Actions", "Accéder").PerformClick()
         If ouverte(Of frm_QualificationSite)() IsNot Nothing Then ouverte(Of frm_QualificationSite)().Dispose()
         Return ouverte(Of frm_Dossier)()
     End Function
@@ -124,14 +67,14 @@ Public Class DossierScreensTests
     End Function
 
     ' A grid's rows without their hidden code column, sorted.
-    Private Shared Function lignes(ByVal f As Form, ByVal grille As String) As String()
+    Private Shared Function lignesSansCode(ByVal f As Form, ByVal grille As String) As String()
         Dim vue As DataView = CType(ctl(Of DataGrid)(f, grille).DataSource, DataView)
         Return vue.Cast(Of DataRowView)().Select(Function(r) String.Join("|", r.Row.ItemArray.Skip(If(r.Row.ItemArray.Length > 1, 1, 0)))).OrderBy(Function(x) x).ToArray()
     End Function
 
     <Fact>
     Public Sub Dossiers_ListsEveryDossierWithItsStatus_OrOneStatus()
-        Dim l As frm_Dossiers = liste()
+        Dim l As frm_Dossiers = listeDossiers(idDossier)
         Assert.Equal("Dossiers Essai|001|Fermé|02/05/24|EXT", ligne(l))
         l.afficherDossiers("OPENED", l.fen_appelante_)
         Assert.Null(ligne(l))
@@ -141,7 +84,7 @@ Public Class DossierScreensTests
 
     <Fact>
     Public Sub Acceder_OpensThePendingDossier_WhichBecomesOpened()
-        Dim l As frm_Dossiers = liste()
+        Dim l As frm_Dossiers = listeDossiers(idDossier)
         menu(l, "Actions", "Accéder").PerformClick()
         Dim f As frm_Dossier = ouverte(Of frm_Dossier)()
         Assert.Equal(idDossier, f.vidDossier)
@@ -158,7 +101,7 @@ Public Class DossierScreensTests
 
     <Fact>
     Public Sub Precedent_RefreshesTheMainScreenAndCloses()
-        Dim l As frm_Dossiers = liste()
+        Dim l As frm_Dossiers = listeDossiers(idDossier)
         executer("update dossiertech set statut_dossier='VALIDATED'")
         menu(l, "Fichier", "Précédent").PerformClick()
         Assert.True(l.IsDisposed)
@@ -167,7 +110,7 @@ Public Class DossierScreensTests
 
     <Fact>
     Public Sub Quitter_ClosesTheDatabase()
-        menu(liste(), "Fichier", "Quitter").PerformClick()
+        menu(listeDossiers(idDossier), "Fichier", "Quitter").PerformClick()
         ' takes the quit that Application.Exit posts, which would end the next test's dialog at once
         Application.DoEvents()
         Assert.Equal(ConnectionState.Closed, SQLCE.dbShared.State)
@@ -207,9 +150,9 @@ Public Class DossierScreensTests
     Public Sub Synthese_ShowsTheTradesCounts_InterventionsAndRemarks()
         Dim s As frm_DossierSynthese = synthese(dossier())
         Assert.Equal({"3", "1", "1", "1"}, textes(s, "lbl_materiels", "lbl_verif", "lbl_non_verifies_justifies", "lbl_non_verifies_non_justifies"))
-        Assert.Equal({"Recharge extincteur|2", "Vérification extincteur|1"}, lignes(s, "grid_intervention"))
-        Assert.Equal({"Extincteur poudre 6 kg|1"}, lignes(s, "grid_materiels"))
-        Assert.Equal({"Goupille changée"}, lignes(s, "grid_remarques"))
+        Assert.Equal({"Recharge extincteur|2", "Vérification extincteur|1"}, lignesSansCode(s, "grid_intervention"))
+        Assert.Equal({"Extincteur poudre 6 kg|1"}, lignesSansCode(s, "grid_materiels"))
+        Assert.Equal({"Goupille changée"}, lignesSansCode(s, "grid_remarques"))
     End Sub
 
     <Fact>
@@ -273,7 +216,7 @@ Public Class DossierScreensTests
         Dim d As clsDossier = charge()
         d.statutDossier = "OPENED"
         Assert.True(d.sauver())
-        menu(liste(), "Actions", "Accéder").PerformClick()
+        menu(listeDossiers(idDossier), "Actions", "Accéder").PerformClick()
         Assert.Null(ouverte(Of frm_QualificationSite)())
         Assert.Equal(New Date(2024, 5, 2, 10, 0, 0), charge().dateStatut)
         Assert.Equal("Ouvert", ctl(Of Label)(ouverte(Of frm_Dossier)(), "lbl_Statut").Text)
@@ -339,8 +282,8 @@ Public Class DossierScreensTests
         executer("update dossiertech set code_metier='TOUS'")
         Dim s As frm_DossierSynthese = synthese(dossier())
         Assert.Equal({"4", "2", "1", "1"}, textes(s, "lbl_materiels", "lbl_verif", "lbl_non_verifies_justifies", "lbl_non_verifies_non_justifies"))
-        Assert.Equal({"Contrôle bloc|1", "Recharge extincteur|2", "Vérification extincteur|1"}, lignes(s, "grid_intervention"))
-        Assert.Equal({"Bloc hors service", "Goupille changée"}, lignes(s, "grid_remarques"))
+        Assert.Equal({"Contrôle bloc|1", "Recharge extincteur|2", "Vérification extincteur|1"}, lignesSansCode(s, "grid_intervention"))
+        Assert.Equal({"Bloc hors service", "Goupille changée"}, lignesSansCode(s, "grid_remarques"))
     End Sub
 
 End Class

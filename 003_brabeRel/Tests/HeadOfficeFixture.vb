@@ -46,6 +46,7 @@ Public Class HeadOfficeFixture
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If server IsNot Nothing Then server.Kill()
+        ' waited for, so that the next class's fixture does not take the dying server for a live one
+        If server IsNot Nothing Then server.Kill() : server.WaitForExit()
     End Sub
 End Class

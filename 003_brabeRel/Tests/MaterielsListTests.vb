@@ -1,28 +1,18 @@
-Imports System.Data.SqlServerCe
-
 ''' <summary>
 ''' The equipment list of a dossier (frm_Materiels), and the screens that nothing opens (frm_Param,
 ''' frm_SyntheseGlobale, frm_MaterielEALVO), on a database of their own.
 ''' </summary>
-<Collection("db")>
 Public Class MaterielsListTests
     Implements IDisposable
 
-    Private ReadOnly dossier As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
+    Private ReadOnly base As String = baseTemporaire()
     Private ReadOnly idDossier As Long
 
     Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
-        Directory.CreateDirectory(dossier)
-        SQLCE.connstrShared = "Data Source=" & Path.Combine(dossier, "braberel.sdf")
-        Assert.True(SQLCE.createDatabase())
-        SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
-        SQLCE.dbShared.Open()
-        SQLCE.populateDatabase()
+        ouvrirBase()
         executer("insert into tiers (pcf_code, pcf_rs) values ('MATL1', 'Client liste')")
         executer("insert into adresses (adr_tbl, adr_code, adr_numero, adr_rs) values ('PCF', 'MATL1', 'A1', 'Site liste')")
-        executer("insert into dossiertech (codeclient, code_adresse, statut_dossier, code_metier) values ('MATL1', 'A1', 'OPENED', 'TOUS')")
-        idDossier = CLng(scalaire("select max(id_dossier) from dossiertech"))
+        idDossier = nouveauDossier("MATL1", "A1", "OPENED", Nothing, "TOUS")
         ' num_ext, batiment, niveau, marque, type, verifie, raison_non_verif, site_rupture, year, cbar
         materiel("3", "B", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2015, "CB0000000001")
         materiel("1", "A", "1er étage", "Lumivex", "RIA25", 0, "Local fermé", "S2", 2010, "RIA-7")
@@ -31,49 +21,12 @@ Public Class MaterielsListTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            f.Dispose()
-        Next
-        SQLCE.dbShared.Close()
-        Directory.Delete(dossier, True)
+        fermer(base)
     End Sub
-
-    Private Sub executer(ByVal sql As String, ByVal ParamArray valeurs() As Object)
-        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
-        cmd.CommandText = sql
-        For i As Integer = 0 To valeurs.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, If(valeurs(i), DBNull.Value))
-        Next
-        cmd.ExecuteNonQuery()
-    End Sub
-
-    Private Function scalaire(ByVal sql As String) As Object
-        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
-        cmd.CommandText = sql
-        Return cmd.ExecuteScalar()
-    End Function
 
     Private Sub materiel(ByVal num As String, ByVal bat As String, ByVal niv As String, ByVal marque As String, ByVal type As String, ByVal verifie As Object, ByVal raison As String, ByVal rupture As String, ByVal annee As Integer, ByVal cbar As String)
         executer("insert into bvlinvent (codeclient, code_adresse, num_ext, batiment, niveau, localisation, marque, type, verifie, raison_non_verif, site_rupture, mise_en_service, cbar, est_enfant) values ('MATL1', 'A1', @p0, @p1, @p2, 'Hall', @p3, @p4, @p5, @p6, @p7, @p8, @p9, 0)", num, bat, niv, marque, type, verifie, raison, rupture, annee, cbar)
     End Sub
-
-    ' Opens the list as frm_Dossier does.
-    Private Function ouvrir() As frm_Materiels
-        Dim f As New frm_Materiels
-        f.afficher(idDossier, Nothing)
-        Application.DoEvents()
-        Return f
-    End Function
-
-    ' A control of a form, by name (the designer's fields are Friend).
-    Private Function ctl(Of T As Control)(ByVal f As Form, ByVal nom As String) As T
-        Return CType(f.Controls.Find(nom, True)(0), T)
-    End Function
-
-    ' A menu item of a form, by its text.
-    Private Function menu(ByVal f As Form, ByVal texte As String) As MenuItem
-        Return f.Menu.MenuItems.Cast(Of MenuItem).SelectMany(Function(m) m.MenuItems.Cast(Of MenuItem).Concat({m})).First(Function(m) m.Text = texte)
-    End Function
 
     ' The N° column of the grid, top to bottom.
     Private Function numeros(ByVal f As frm_Materiels) As String()
@@ -89,7 +42,7 @@ Public Class MaterielsListTests
 
     <Fact>
     Public Sub Afficher_ListsTheSiteEquipment()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         Assert.Equal({"3", "1", "2"}, numeros(f))
         Assert.Equal("Client liste", ctl(Of Label)(f, "lbl_client").Text)
     End Sub
@@ -105,7 +58,7 @@ Public Class MaterielsListTests
     <InlineData("Métier", "RIA", "1")>
     <InlineData("Saut de page", "S1", "3,2")>
     Public Sub Filtre_ShowsTheMatchingEquipment(ByVal filtre As String, ByVal valeur As String, ByVal attendus As String)
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), filtre)
         choisir(ctl(Of ComboBox)(f, "lst_Valeur"), valeur)
         Assert.Equal(attendus.Split(","c), numeros(f))
@@ -116,7 +69,7 @@ Public Class MaterielsListTests
     <InlineData("Bâtiment", "1,3,2")>
     <InlineData("Année", "1,3,2")>
     Public Sub Tri_OrdersTheList(ByVal tri As String, ByVal attendus As String)
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_tri"), tri)
         Assert.Equal(attendus.Split(","c), numeros(f))
     End Sub
@@ -127,7 +80,7 @@ Public Class MaterielsListTests
     <InlineData("RIA-7", True, "frm_MaterielRIA")>
     <InlineData("CB0000000001", False, "frm_Materiel")>
     Public Sub CodeBarre_OpensTheScannedEquipment(ByVal code As String, ByVal entree As Boolean, ByVal ecran As String)
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         Dim cb = ctl(Of TextBox)(f, "TextBox1")
         Using New MessageBoxes()
             cb.Text = code
@@ -137,24 +90,24 @@ Public Class MaterielsListTests
         Assert.Equal("", cb.Text)
         Dim fiche As Object = Application.OpenForms.Cast(Of Form).Last()
         Assert.Equal(ecran, fiche.GetType().Name)
-        Assert.Equal(CLng(scalaire("select id_l_invent from bvlinvent where cbar='" & code & "'")), fiche.idMateriel)
+        Assert.Equal(CLng(executer("select id_l_invent from bvlinvent where cbar='" & code & "'")), fiche.idMateriel)
     End Sub
 
     <Fact>
     Public Sub Supprimer_DeletesTheCurrentRow()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         ctl(Of DataGrid)(f, "grid_Materiels").CurrentRowIndex = 1
         Using boxes As New MessageBoxes("Yes")
-            menu(f, "Supprimer").PerformClick()
+            menu(f, "Actions", "Supprimer").PerformClick()
             Assert.Equal({"Etes-vous sûr de vouloir supprimer ?"}, boxes.Texts)
         End Using
         Assert.Equal({"3", "2"}, numeros(f))
-        Assert.Equal(0, CInt(scalaire("select count(*) from bvlinvent where codeclient='MATL1' and num_ext='1'")))
+        Assert.Equal(0, CInt(executer("select count(*) from bvlinvent where codeclient='MATL1' and num_ext='1'")))
     End Sub
 
     <Fact>
     Public Sub Actualiser_ShowsNewRowsUnderTheFilter()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Niveau")
         choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "RDC")
         materiel("7", "C", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2021, Nothing)
@@ -165,7 +118,7 @@ Public Class MaterielsListTests
 
     <Fact>
     Public Sub Reset_ClearsTheFilter()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Bâtiment")
         choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "A")
         ctl(Of Button)(f, "lst_Reset").PerformClick()
@@ -187,13 +140,13 @@ Public Class MaterielsListTests
         ctl(Of CheckBox)(f, "chk_NoIntegration").Checked = True
         menu(f, "Sauvegarder").PerformClick()
         Assert.False(f.Visible)
-        Assert.Equal("a@client.example", scalaire("select onlytoemail from paramtech where id_param=1"))
-        Assert.True(CBool(scalaire("select no_integration from paramtech where id_param=1")))
+        Assert.Equal("a@client.example", executer("select onlytoemail from paramtech where id_param=1"))
+        Assert.True(CBool(executer("select no_integration from paramtech where id_param=1")))
     End Sub
 
     <Fact>
     Public Sub SyntheseGlobale_ShowsOperationsCountsAndRemarks()
-        Dim id1 = CLng(scalaire("select id_l_invent from bvlinvent where cbar='RIA-7'"))
+        Dim id1 = CLng(executer("select id_l_invent from bvlinvent where cbar='RIA-7'"))
         executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 2)", id1)
         executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPRIACTL', 3)", id1)
         materiel("4", "B", "RDC", "Ignifex", "EXP6", 1, Nothing, "S1", 2015, Nothing)
@@ -203,16 +156,15 @@ Public Class MaterielsListTests
             f.afficher("MATL1", "", Nothing)
             Assert.Empty(boxes.Texts)
         End Using
-        Dim lignes = Function(nom As String) CType(ctl(Of DataGrid)(f, nom).DataSource, DataView).Cast(Of DataRowView).Select(Function(r) String.Join("|", r.Row.ItemArray)).ToArray()
-        Assert.Equal({"OPRIACTL|Contrôle RIA|5"}, lignes("grid_intervention"))
-        Assert.Equal({"EXP6|Extincteur poudre 6 kg|2"}, lignes("grid_materiels"))
-        Assert.Equal({"Goupille absente"}, lignes("grid_remarques"))
+        Assert.Equal({"OPRIACTL|Contrôle RIA|5"}, lignes(f, "grid_intervention"))
+        Assert.Equal({"EXP6|Extincteur poudre 6 kg|2"}, lignes(f, "grid_materiels"))
+        Assert.Equal({"Goupille absente"}, lignes(f, "grid_remarques"))
     End Sub
 
     ' Opens the EALVO screen from the list, as the trade screens are opened.
     Private Function fiche(ByVal liste As frm_Materiels, ByVal cbar As String) As frm_MaterielEALVO
         Dim f As New frm_MaterielEALVO
-        Dim id As Long = If(cbar Is Nothing, 0, CLng(scalaire("select id_l_invent from bvlinvent where cbar='" & cbar & "'")))
+        Dim id As Long = If(cbar Is Nothing, 0, CLng(executer("select id_l_invent from bvlinvent where cbar='" & cbar & "'")))
         Using boxes As New MessageBoxes()
             f.afficher(id, id = 0, "MATL1", "A1", liste, 0, idDossier, False, 0)
             Application.DoEvents()
@@ -223,7 +175,7 @@ Public Class MaterielsListTests
 
     <Fact>
     Public Sub EALVO_EditsAndSavesTheEquipment()
-        Dim liste = ouvrir()
+        Dim liste = listeMateriels(idDossier)
         Dim f = fiche(liste, "RIA-7")
         Assert.Equal("1", ctl(Of TextBox)(f, "fld_numExt").Text)
         Assert.Equal("RIA25", ctl(Of ComboBox)(f, "lst_Type").Text)
@@ -231,42 +183,42 @@ Public Class MaterielsListTests
         ctl(Of ComboBox)(f, "lst_Batiment").Text = "Z"
         ctl(Of Button)(f, "but_sauver").PerformClick()
         Assert.False(f.Visible)
-        Assert.Equal("Z", scalaire("select batiment from bvlinvent where cbar='RIA-7'"))
+        Assert.Equal("Z", executer("select batiment from bvlinvent where cbar='RIA-7'"))
         Assert.Equal({"3", "1", "2"}, numeros(liste))
     End Sub
 
     ' A new equipment gets no reason that the user did not choose.
     <Fact>
     Public Sub EALVO_New_InsertsTheEquipment()
-        Dim liste = ouvrir()
+        Dim liste = listeMateriels(idDossier)
         Dim f = fiche(liste, Nothing)
         ctl(Of TextBox)(f, "fld_numExt").Text = "5"
         ctl(Of ComboBox)(f, "lst_Type").Text = "EXE6:Extincteur eau 6 L"
         ctl(Of Button)(f, "but_sauver").PerformClick()
         Assert.Equal({"3", "1", "2", "5"}, numeros(liste))
-        Assert.Equal("EXE6", scalaire("select type from bvlinvent where codeclient='MATL1' and num_ext='5'"))
-        Assert.Equal("|", scalaire("select raison_non_verif+'|'+raison_devis from bvlinvent where codeclient='MATL1' and num_ext='5'"))
+        Assert.Equal("EXE6", executer("select type from bvlinvent where codeclient='MATL1' and num_ext='5'"))
+        Assert.Equal("|", executer("select raison_non_verif+'|'+raison_devis from bvlinvent where codeclient='MATL1' and num_ext='5'"))
     End Sub
 
     <Fact>
     Public Sub EALVO_AddsThenRemovesAnIntervention()
-        Dim f = fiche(ouvrir(), "RIA-7")
+        Dim f = fiche(listeMateriels(idDossier), "RIA-7")
         Dim grille = ctl(Of DataGrid)(f, "grid_intervention")
         ctl(Of ComboBox)(f, "lst_articles").Text = "Contrôle RIA:OPRIACTL"
         ctl(Of Button)(f, "but_Add").PerformClick()
         Assert.Equal("OPRIACTL", CType(grille.DataSource, DataView)(0)("Code"))
-        Assert.Equal(1, CInt(scalaire("select quantity from intervention where art_code='OPRIACTL'")))
+        Assert.Equal(1, CInt(executer("select quantity from intervention where art_code='OPRIACTL'")))
         grille.CurrentRowIndex = 0
         ctl(Of Button)(f, "but_del").PerformClick()
         Assert.Equal(0, CType(grille.DataSource, DataView).Count)
-        Assert.Equal(0, CInt(scalaire("select count(*) from intervention")))
+        Assert.Equal(0, CInt(executer("select count(*) from intervention")))
     End Sub
 
     <Fact>
     Public Sub EALVO_SubComponent_OpensANewChildScreen()
-        Dim f = fiche(ouvrir(), "RIA-7")
+        Dim f = fiche(listeMateriels(idDossier), "RIA-7")
         Using New MessageBoxes()
-            menu(f, "Créer un sous-composant").PerformClick()
+            menu(f, "Actions", "Créer un sous-composant").PerformClick()
         End Using
         Assert.True(f.fenNewComposant.Visible)
         Assert.True(f.fenNewComposant.estEnfant)
@@ -276,7 +228,7 @@ Public Class MaterielsListTests
     ' "Valider + Nouveau" saves, then leaves the screen ready for the next new equipment.
     <Fact>
     Public Sub EALVO_SaveAndNew_ChainsToANewOne()
-        Dim liste = ouvrir()
+        Dim liste = listeMateriels(idDossier)
         Dim f = fiche(liste, Nothing)
         ctl(Of TextBox)(f, "fld_numExt").Text = "5"
         ctl(Of ComboBox)(f, "lst_Type").Text = "EXE6"
@@ -286,7 +238,7 @@ Public Class MaterielsListTests
         End Using
         Assert.True(f.newMateriel)
         Assert.Equal("", ctl(Of TextBox)(f, "fld_numExt").Text)
-        Assert.Equal(1, CInt(scalaire("select count(*) from bvlinvent where codeclient='MATL1' and num_ext='5'")))
+        Assert.Equal(1, CInt(executer("select count(*) from bvlinvent where codeclient='MATL1' and num_ext='5'")))
     End Sub
 
     ' The rules the list's jobs rest on: the trade condition, the filters' SQL, the sort, the delete
@@ -296,13 +248,13 @@ Public Class MaterielsListTests
     <Fact>
     Public Sub Afficher_DossierOfOneTrade_ListsOnlyThatTrade()
         executer("update dossiertech set code_metier='EXT' where id_dossier=@p0", idDossier)
-        Assert.Equal({"3", "2"}, numeros(ouvrir()))
+        Assert.Equal({"3", "2"}, numeros(listeMateriels(idDossier)))
     End Sub
 
     ' Another kind of filter replaces the values, even after a list bound to a query.
     <Fact>
     Public Sub Filtre_AnotherKindReplacesTheValues()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Bâtiment")
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Vérifié")
         Dim valeurs = ctl(Of ComboBox)(f, "lst_Valeur")
@@ -314,7 +266,7 @@ Public Class MaterielsListTests
     ' A typed value works as a listed one, with its quote doubled in the SQL.
     <Fact>
     Public Sub Filtre_TypedValue_QuoteDoubled()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Bâtiment")
         ctl(Of ComboBox)(f, "lst_Valeur").Text = "L'atelier"
         ctl(Of Button)(f, "Button1").PerformClick()
@@ -325,7 +277,7 @@ Public Class MaterielsListTests
     ' The trade filter passes no WHERE fragment: the trade replaces the dossier's in the query.
     <Fact>
     Public Sub Filtre_Metier_UsesTheTradeCondition()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Métier")
         choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "EXT")
         Assert.Equal(" ", f.filterstr_)
@@ -336,7 +288,7 @@ Public Class MaterielsListTests
     ' A filter with an empty value does not reload: the grid keeps its rows.
     <Fact>
     Public Sub Filtre_EmptyValue_KeepsTheRows()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Marque")
         choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "Lumivex")
         ctl(Of ComboBox)(f, "lst_Valeur").Text = ""
@@ -347,7 +299,7 @@ Public Class MaterielsListTests
     ' A new sort keeps the filter.
     <Fact>
     Public Sub Tri_KeepsTheFilter()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         choisir(ctl(Of ComboBox)(f, "lst_Filtre"), "Niveau")
         choisir(ctl(Of ComboBox)(f, "lst_Valeur"), "RDC")
         choisir(ctl(Of ComboBox)(f, "lst_tri"), "N° ext")
@@ -357,10 +309,10 @@ Public Class MaterielsListTests
 
     <Fact>
     Public Sub Supprimer_AnsweredNo_KeepsTheRow()
-        Dim f = ouvrir()
+        Dim f = listeMateriels(idDossier)
         ctl(Of DataGrid)(f, "grid_Materiels").CurrentRowIndex = 1
         Using New MessageBoxes("No")
-            menu(f, "Supprimer").PerformClick()
+            menu(f, "Actions", "Supprimer").PerformClick()
         End Using
         Assert.Equal({"3", "1", "2"}, numeros(f))
     End Sub
@@ -376,13 +328,13 @@ Public Class MaterielsListTests
             Assert.Equal(1, boxes.Texts.Count)
         End Using
         Assert.True(f.Visible)
-        Assert.True(IsDBNull(scalaire("select onlycustomers from paramtech where id_param=1")))
+        Assert.True(IsDBNull(executer("select onlycustomers from paramtech where id_param=1")))
     End Sub
 
     ' Without a type nothing is saved.
     <Fact>
     Public Sub EALVO_NoType_Refused()
-        Dim f = fiche(ouvrir(), Nothing)
+        Dim f = fiche(listeMateriels(idDossier), Nothing)
         Using boxes As New MessageBoxes()
             ctl(Of Button)(f, "but_sauver").PerformClick()
             Assert.Equal({"Type obligatoire"}, boxes.Texts)

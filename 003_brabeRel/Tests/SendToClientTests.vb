@@ -1,4 +1,3 @@
-Imports System.Data.SqlServerCe
 Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
@@ -10,7 +9,6 @@ Imports System.Text.RegularExpressions
 ''' answers; the send is logged at head office. Data of its own (client SENDCL01, an extinguisher
 ''' dossier) in the shared local database.
 ''' </summary>
-<Collection("db")>
 Public Class SendToClientTests
     Implements IClassFixture(Of HeadOfficeFixture), IDisposable
 
@@ -21,18 +19,9 @@ Public Class SendToClientTests
 
     ' Two extinguishers and one lighting unit at address 001, and an EXT dossier for the address.
     Public Sub New()
-        ' The program's date literals ("30/12/1899") are written for the French device.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         SQLCE.connstrShared = "Data Source=\braberel.sdf"
-        If Not SQLCE.checkExistingDatabase() Then SQLCE.createDatabase()
-        SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
-        SQLCE.dbShared.Open()
-        If CLng(executer("select count(*) from metiers where code_metier='EXT'")) = 0 Then SQLCE.populateDatabase()
-        For Each table In {"bvlinvent", "dossiertech"}
-            executer("delete from " & table & " where codeclient=@p0", CLIENT)
-        Next
-        executer("delete from adresses where adr_code=@p0", CLIENT)
-        executer("delete from tiers where pcf_code=@p0", CLIENT)
+        ouvrirBase()
+        effacerClient(CLIENT)
         executer("insert into tiers (pcf_code, pcf_rs, pcf_email) values (@p0, 'Envoi Essai', 'contact@sendcl.example')", CLIENT)
         executer("insert into adresses (adr_tbl, adr_code, adr_numero, adr_rs, adr_rue, adr_comp, adr_cp, adr_ville, adr_rs2, adr_url) values ('PCF', @p0, '001', 'Envoi Essai', '3 rue du Rapport', 'BP 9', '69003', 'Lyon', 'Entrepôt', 'www.sendcl.example')", CLIENT)
         For Each m In {New Object() {"EXT-002", "Niveau 1", "Couloir", "Desautel", 2020, "EXE6", ""},
@@ -40,56 +29,23 @@ Public Class SendToClientTests
                        New Object() {"BAES-01", "Niveau 0", "Hall", "Luminox", 2021, "BAESEVAC", ""}}
             executer("insert into bvlinvent (codeclient, code_adresse, num_ext, batiment, niveau, localisation, marque, mise_en_service, type, epreuve_dch, est_enfant) values (@p0, '001', @p1, 'Bât A', @p2, @p3, @p4, @p5, @p6, @p7, 0)", New Object() {CLIENT}.Concat(m).ToArray())
         Next
-        executer("insert into dossiertech (codeclient, code_adresse, statut_dossier, date_statut, code_metier, code_docref) values (@p0, '001', 'VALIDATED', @p1, 'EXT', '')", CLIENT, New Date(2024, 5, 2, 10, 0, 0))
-        idDossier = CLng(executer("select max(id_dossier) from dossiertech where codeclient=@p0", CLIENT))
+        idDossier = nouveauDossier(CLIENT, "001", "VALIDATED", New Date(2024, 5, 2, 10, 0, 0), "EXT")
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        SQLCE.dbShared.Close()
+        fermer()
         receiver.Stop()
         Directory.Delete(recus, True)
     End Sub
-
-    Private Function executer(ByVal sql As String, ByVal ParamArray valeurs() As Object) As Object
-        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
-        cmd.CommandText = sql
-        For i As Integer = 0 To valeurs.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, valeurs(i))
-        Next
-        Return cmd.ExecuteScalar()
-    End Function
-
-    Private Shared Function ctl(Of T As Control)(ByVal f As Form, ByVal nom As String) As T
-        Return CType(f.Controls.Find(nom, True)(0), T)
-    End Function
-
-    Private Shared Function menu(ByVal f As Form, ByVal ParamArray chemin() As String) As MenuItem
-        Dim m As Menu = f.Menu
-        For Each texte In chemin
-            m = m.MenuItems.Cast(Of MenuItem)().First(Function(x) x.Text = texte)
-        Next
-        Return CType(m, MenuItem)
-    End Function
 
     ' The sending screen as "Transmettre au client" opens it on this test's dossier. Its mail
     ' component keeps the form's server name and is only sent to the receiver's port.
     Private Function envoi() As frm_SendToClient
         Using boxes As New MessageBoxes()
-            Dim main As New frm_Main()
-            menu(main, "Dossiers").PerformClick()
-            Dim l As frm_Dossiers = Application.OpenForms.OfType(Of frm_Dossiers)().Last()
-            Dim grille As DataGrid = ctl(Of DataGrid)(l, "grid_Dossiers")
-            Dim vue As DataView = CType(grille.DataSource, DataView)
-            For i As Integer = 0 To vue.Count - 1
-                If vue(i)("Ref").ToString() = idDossier.ToString() Then grille.CurrentRowIndex = i
-            Next
-            menu(l, "Actions", "Transmettre au client").PerformClick()
+            menu(listeDossiers(idDossier), "Actions", "Transmettre au client").PerformClick()
             Assert.Empty(boxes.Texts)
         End Using
-        Dim f As frm_SendToClient = Application.OpenForms.OfType(Of frm_SendToClient)().Last()
+        Dim f As frm_SendToClient = ouverte(Of frm_SendToClient)()
         Dim smtp As Dratalin.Email.Smtp = CType(f.GetType().GetProperty("Smtp1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Dratalin.Email.Smtp)
         smtp.Port = CType(receiver.LocalEndpoint, IPEndPoint).Port
         Return f

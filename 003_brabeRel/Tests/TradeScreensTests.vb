@@ -1,12 +1,8 @@
-Imports System.Data.SqlServerCe
-Imports System.Reflection
-
 ''' <summary>
 ''' The RIA, SDH, PCF and CS equipment screens as a user goes through them from the equipment list:
 ''' open, edit and Valider, interventions, sub-component, Valider + Nouveau, and the CS check
 ''' screens. Data of its own (client TRADES01) in the shared local database.
 ''' </summary>
-<Collection("db")>
 Public Class TradeScreensTests
     Implements IDisposable
 
@@ -17,21 +13,12 @@ Public Class TradeScreensTests
     ' One dossier per trade at one address, and one piece of equipment of each trade.
     Public Sub New()
         SQLCE.connstrShared = "Data Source=\braberel.sdf"
-        If Not SQLCE.checkExistingDatabase() Then SQLCE.createDatabase()
-        SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
-        SQLCE.dbShared.Open()
-        If CLng(executer("select count(*) from metiers where code_metier='EXT'")) = 0 Then SQLCE.populateDatabase()
-        executer("delete from intervention where id_l_invent in (select id_l_invent from bvlinvent where codeclient=@p0)", CLIENT)
-        For Each table In {"bvlinvent", "dossiertech"}
-            executer("delete from " & table & " where codeclient=@p0", CLIENT)
-        Next
-        executer("delete from adresses where adr_code=@p0", CLIENT)
-        executer("delete from tiers where pcf_code=@p0", CLIENT)
+        ouvrirBase()
+        effacerClient(CLIENT)
         executer("insert into tiers (pcf_code, pcf_rs, pcf_ville, xxx_42dr4, xxx_46dr5, xxx_44dq4, xxx_48dq5) values (@p0, 'Métiers Essai', 'Lille', @p1, @p1, @p1, @p1)", CLIENT, New Date(2024, 1, 2))
         executer("insert into adresses (adr_tbl, adr_code, adr_numero, adr_rs, adr_ville) values ('PCF', @p0, '001', 'Métiers Essai', 'Lille')", CLIENT)
         For Each metier In {"RIA", "SDH", "PCF", "CS"}
-            executer("insert into dossiertech (codeclient, code_adresse, statut_dossier, date_statut, code_metier, code_docref) values (@p0, '001', 'OPENED', @p1, @p2, '')", CLIENT, New Date(2024, 6, 3), metier)
-            dossiers(metier) = CLng(executer("select max(id_dossier) from dossiertech where codeclient=@p0", CLIENT))
+            dossiers(metier) = nouveauDossier(CLIENT, "001", "OPENED", New Date(2024, 6, 3), metier)
         Next
         ria = materiel("RIA25", "insert into bvlinvent (codeclient, code_adresse, num_ext, batiment, niveau, localisation, mise_en_service, type, est_enfant, date_der_ver, pression_statique, pression_dynamique, riaplusdefavorise, riaerp) values (@p0, '001', 'R1', 'B', 'RDC', 'Hall', 2019, @p1, 0, @p2, '6', '4', 'N', 'N')")
         sdh = materiel("SDHVOL")
@@ -40,87 +27,17 @@ Public Class TradeScreensTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        SQLCE.dbShared.Close()
+        fermer()
     End Sub
-
-    Private Function executer(ByVal sql As String, ByVal ParamArray valeurs() As Object) As Object
-        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
-        cmd.CommandText = sql
-        For i As Integer = 0 To valeurs.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, valeurs(i))
-        Next
-        Return cmd.ExecuteScalar()
-    End Function
 
     Private Function materiel(ByVal type As String, Optional ByVal sql As String = "insert into bvlinvent (codeclient, code_adresse, num_ext, batiment, niveau, localisation, mise_en_service, type, est_enfant, date_der_ver) values (@p0, '001', '1', 'B', 'RDC', 'Hall', 2019, @p1, 0, @p2)") As Long
         executer(sql, CLIENT, type, New Date(2024, 3, 1))
         Return CLng(executer("select max(id_l_invent) from bvlinvent where codeclient=@p0", CLIENT))
     End Function
 
-    Private Function colonne(ByVal id As Long, ByVal nom As String) As Object
-        Return executer("select " & nom & " from bvlinvent where id_l_invent=@p0", id)
-    End Function
-
-    Private Shared Function ctl(Of T As Control)(ByVal f As Form, ByVal nom As String) As T
-        Return CType(f.Controls.Find(nom, True)(0), T)
-    End Function
-
-    Private Shared Sub saisir(ByVal f As Form, ByVal nom As String, ByVal texte As String)
-        ctl(Of Control)(f, nom).Text = texte
-    End Sub
-
     Private Shared Sub cocher(ByVal f As Form, ByVal nom As String)
         ctl(Of CheckBox)(f, nom).Checked = True
     End Sub
-
-    Private Shared Sub cliquer(ByVal f As Form, ByVal nom As String)
-        ctl(Of Button)(f, nom).PerformClick()
-    End Sub
-
-    Private Shared Function menu(ByVal f As Form, ByVal ParamArray chemin() As String) As MenuItem
-        Dim m As Menu = f.Menu
-        For Each texte In chemin
-            m = m.MenuItems.Cast(Of MenuItem)().First(Function(x) x.Text = texte)
-        Next
-        Return CType(m, MenuItem)
-    End Function
-
-    Private Shared Function ouverte(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
-    End Function
-
-    ' The rows of a grid (equipment list or interventions) as "col|col|...".
-    Private Shared Function lignes(ByVal f As Form, ByVal grille As String) As String()
-        Dim vue As DataView = CType(ctl(Of DataGrid)(f, grille).DataSource, DataView)
-        Return vue.Cast(Of DataRowView)().Select(Function(r) String.Join("|", r.Row.ItemArray)).ToArray()
-    End Function
-
-    ' The equipment list of the trade's dossier, as the dossier screen opens it.
-    Private Function liste(ByVal metier As String) As frm_Materiels
-        Dim l As New frm_Materiels()
-        l.afficher(dossiers(metier), Nothing)
-        Return l
-    End Function
-
-    ' A double-click on the equipment's row of the list opens its trade screen.
-    Private Function ouvrir(Of T As Form)(ByVal l As frm_Materiels, ByVal id As Long) As T
-        Dim grille As DataGrid = ctl(Of DataGrid)(l, "grid_Materiels")
-        Dim vue As DataView = CType(grille.DataSource, DataView)
-        For i As Integer = 0 To vue.Count - 1
-            If vue(i)("Id").ToString() = id.ToString() Then grille.CurrentRowIndex = i
-        Next
-        GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grille, {EventArgs.Empty})
-        Return ouverte(Of T)()
-    End Function
-
-    ' Actions > Nouveau of the list opens the dossier trade's screen on a new record.
-    Private Shared Function nouveau(Of T As Form)(ByVal l As frm_Materiels) As T
-        menu(l, "Actions", "Nouveau").PerformClick()
-        Return ouverte(Of T)()
-    End Function
 
     ' The answers a RIA needs before it can be saved.
     Private Shared Sub remplirRIA(ByVal f As Form)
@@ -133,9 +50,9 @@ Public Class TradeScreensTests
 
     <Fact>
     Public Sub RIA_OpenEditValider_SavesAndTheListShowsTheRow()
-        Dim l As frm_Materiels = liste("RIA")
+        Dim l As frm_Materiels = listeMateriels(dossiers("RIA"))
         Dim f As frm_MaterielRIA = ouvrir(Of frm_MaterielRIA)(l, ria)
-        Assert.Equal({"R1", "Hall", "RIA25", "6", "4", "N"}, {"fld_numExt", "lst_localisation", "lst_Type", "lst_PStatique", "lst_PDyn", "lst_riaplusdefavorise"}.Select(Function(n) ctl(Of Control)(f, n).Text).ToArray())
+        Assert.Equal({"R1", "Hall", "RIA25", "6", "4", "N"}, textes(f, "fld_numExt", "lst_localisation", "lst_Type", "lst_PStatique", "lst_PDyn", "lst_riaplusdefavorise"))
         saisir(f, "lst_localisation", "Palier")
         cocher(f, "chk_riadif")
         cliquer(f, "Button2")
@@ -149,7 +66,7 @@ Public Class TradeScreensTests
     ' each of them shows when O; nothing is saved before.
     <Fact>
     Public Sub RIA_Valider_AsksForEachMissingAnswer()
-        Dim f As frm_MaterielRIA = nouveau(Of frm_MaterielRIA)(liste("RIA"))
+        Dim f As frm_MaterielRIA = nouveau(Of frm_MaterielRIA)(listeMateriels(dossiers("RIA")))
         Using boxes As New MessageBoxes()
             saisir(f, "lst_Type", "RIA25:RIA DN 25")
             cliquer(f, "Button2")
@@ -171,7 +88,7 @@ Public Class TradeScreensTests
     ' "+" on a new record saves it first, then lists the operation; "-" removes the chosen one.
     <Fact>
     Public Sub RIA_Interventions_AddThenRemove()
-        Dim f As frm_MaterielRIA = nouveau(Of frm_MaterielRIA)(liste("RIA"))
+        Dim f As frm_MaterielRIA = nouveau(Of frm_MaterielRIA)(listeMateriels(dossiers("RIA")))
         remplirRIA(f)
         saisir(f, "lst_articles", "Contrôle RIA:OPRIACTL")
         cliquer(f, "but_Add")
@@ -187,13 +104,13 @@ Public Class TradeScreensTests
     ' The component opens on its parent's place, and is saved linked to it.
     <Fact>
     Public Sub RIA_SousComposant_IsSavedUnderItsParent()
-        Dim l As frm_Materiels = liste("RIA")
+        Dim l As frm_Materiels = listeMateriels(dossiers("RIA"))
         Dim f As frm_MaterielRIA = ouvrir(Of frm_MaterielRIA)(l, ria)
         menu(f, "Actions", "Créer un sous-composant").PerformClick()
         Dim c As frm_MaterielRIA = ouverte(Of frm_MaterielRIA)()
         Assert.NotSame(f, c)
         Assert.True(ctl(Of Label)(c, "lbl_comp").Visible)
-        Assert.Equal({"B", "RDC", "Hall"}, {"lst_Batiment", "lst_Niveau", "lst_localisation"}.Select(Function(n) ctl(Of Control)(c, n).Text).ToArray())
+        Assert.Equal({"B", "RDC", "Hall"}, textes(c, "lst_Batiment", "lst_Niveau", "lst_localisation"))
         remplirRIA(c)
         saisir(c, "fld_numExt", "R1-a")
         cliquer(c, "Button2")
@@ -207,7 +124,7 @@ Public Class TradeScreensTests
     ' place and the RIA answers; its own save is a second row.
     <Fact>
     Public Sub RIA_ValiderNouveau_SavesThenStartsANewRecord()
-        Dim f As frm_MaterielRIA = nouveau(Of frm_MaterielRIA)(liste("RIA"))
+        Dim f As frm_MaterielRIA = nouveau(Of frm_MaterielRIA)(listeMateriels(dossiers("RIA")))
         remplirRIA(f)
         saisir(f, "fld_numExt", "R2")
         saisir(f, "lst_localisation", "Quai")
@@ -217,7 +134,7 @@ Public Class TradeScreensTests
         End Using
         Assert.False(f.IsDisposed)
         Assert.True(f.newMateriel)
-        Assert.Equal({"", "Quai", "6"}, {"fld_numExt", "lst_localisation", "lst_PStatique"}.Select(Function(n) ctl(Of Control)(f, n).Text).ToArray())
+        Assert.Equal({"", "Quai", "6"}, textes(f, "fld_numExt", "lst_localisation", "lst_PStatique"))
         saisir(f, "lst_Type", "RIA25:RIA DN 25")
         saisir(f, "fld_numExt", "R3")
         Using boxes As New MessageBoxes()
@@ -229,7 +146,7 @@ Public Class TradeScreensTests
     ' SDH keeps its central unit's reference, technology, controls and natural air and smoke.
     <Fact>
     Public Sub SDH_OpenEditValider_SavesItsOwnFields()
-        Dim l As frm_Materiels = liste("SDH")
+        Dim l As frm_Materiels = listeMateriels(dossiers("SDH"))
         Dim f As frm_MaterielSDH = ouvrir(Of frm_MaterielSDH)(l, sdh)
         Assert.Equal("SDHVOL", ctl(Of Control)(f, "lst_Type").Text)
         saisir(f, "lst_Ref", "R-200")
@@ -246,7 +163,7 @@ Public Class TradeScreensTests
     ' Valider + Nouveau on a component saves it and starts the next component of the same parent.
     <Fact>
     Public Sub SDH_SousComposant_ValiderNouveau_StaysUnderTheParent()
-        Dim f As frm_MaterielSDH = ouvrir(Of frm_MaterielSDH)(liste("SDH"), sdh)
+        Dim f As frm_MaterielSDH = ouvrir(Of frm_MaterielSDH)(listeMateriels(dossiers("SDH")), sdh)
         menu(f, "Actions", "Créer un sous-composant").PerformClick()
         Dim c As frm_MaterielSDH = ouverte(Of frm_MaterielSDH)()
         For Each n In {"V1", "V2"}
@@ -265,7 +182,7 @@ Public Class TradeScreensTests
     ' A door saves its four checks with their remarks, and is marked as a fire door.
     <Fact>
     Public Sub PCF_OpenEditValider_SavesTheDoorsChecks()
-        Dim l As frm_Materiels = liste("PCF")
+        Dim l As frm_Materiels = listeMateriels(dossiers("PCF"))
         Dim f As frm_MaterielPCF = ouvrir(Of frm_MaterielPCF)(l, pcf)
         cocher(f, "chk_pcfok")
         cocher(f, "chk_groomok")
@@ -281,7 +198,7 @@ Public Class TradeScreensTests
     ' The column's check screen shows what is stored; its answers are saved with the column.
     <Fact>
     Public Sub CS_VerificationsOfTheColumn_AreSavedWithIt()
-        Dim l As frm_Materiels = liste("CS")
+        Dim l As frm_Materiels = listeMateriels(dossiers("CS"))
         Dim f As frm_MaterielCS = ouvrir(Of frm_MaterielCS)(l, cs)
         Assert.Equal("3", ctl(Of Control)(f, "fld_nbpt40s").Text)
         cliquer(f, "Button3")
@@ -302,7 +219,7 @@ Public Class TradeScreensTests
     ' it under the column and start the next outlet.
     <Fact>
     Public Sub CS_SousComposant_HasItsOwnChecks()
-        Dim f As frm_MaterielCS = ouvrir(Of frm_MaterielCS)(liste("CS"), cs)
+        Dim f As frm_MaterielCS = ouvrir(Of frm_MaterielCS)(listeMateriels(dossiers("CS")), cs)
         menu(f, "Action", "Créer un sous-composant").PerformClick()
         Dim c As frm_MaterielCS = ouverte(Of frm_MaterielCS)()
         Assert.Equal("Niveau", ctl(Of Label)(c, "lbl_Niveau").Text)
@@ -322,6 +239,22 @@ Public Class TradeScreensTests
         Assert.Equal({False, True, True}, {"cs_presencebouchon", "cs_presencechainette", "est_enfant"}.Select(Function(n) CBool(colonne(p1, n))).ToArray())
         Assert.True(c.newMateriel)
         Assert.Equal(cs, c.idMaterielParent)
+    End Sub
+    ' A new column starts with no reason chosen: saved unverified (Contrôle OK not ticked) with a
+    ' repair quote, it is refused until a reason is chosen, and nothing is written.
+    <Fact>
+    Public Sub CS_New_QuoteWithoutReason_IsRefused()
+        Dim f As frm_MaterielCS = nouveau(Of frm_MaterielCS)(listeMateriels(dossiers("CS")))
+        Assert.False(ctl(Of CheckBox)(f, "chk_ControleOK").Checked)
+        saisir(f, "lst_Type", "CSCOL:Colonne sèche")
+        saisir(f, "fld_numExt", "C2")
+        cocher(f, "chk_devis")
+        Using boxes As New MessageBoxes()
+            cliquer(f, "but_sauver")
+            Assert.Equal({"Veuillez préciser la raison du système non fonctionnel"}, boxes.Texts)
+        End Using
+        Assert.False(f.IsDisposed)
+        Assert.Equal(0L, CLng(executer("select count(*) from bvlinvent where codeclient=@p0 and num_ext='C2'", CLIENT)))
     End Sub
     ' The inlet is stored as its article code and shown as its list entry; a column with none
     ' shows none and keeps none.

@@ -6,7 +6,6 @@ Imports System.IO.Compression
 ''' Initialisation Bases, Sauvegarde, LogAction, Ajouter, Supprimer, Envoyer si validé.
 ''' Head office knows clients 41100001 (free, addresses 001 and 002) and 41100003 (blocked).
 ''' </summary>
-<Collection("db")>
 Public Class WebServiceTests
     Implements IClassFixture(Of HeadOfficeFixture), IDisposable
 
@@ -16,19 +15,10 @@ Public Class WebServiceTests
     Private ReadOnly imei As String = OpenNETCF.Environment2.MachineName
 
     Public Sub New()
-        ' The program's date literals ("30/12/1899") are written for the French device.
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("fr-FR")
         SQLCE.connstrShared = "Data Source=\braberel.sdf"
-        If Not SQLCE.checkExistingDatabase() Then SQLCE.createDatabase()
-        SQLCE.dbShared = New SqlCeConnection(SQLCE.connstrShared)
-        SQLCE.dbShared.Open()
-        If CLng(executer("select count(*) from metiers where code_metier='EXT'")) = 0 Then SQLCE.populateDatabase()
+        ouvrirBase()
         For Each client In {LIBRE, BLOQUE}
-            executer("delete from intervention where id_l_invent in (select id_l_invent from bvlinvent where codeclient=@p0)", client)
-            executer("delete from bvlinvent where codeclient=@p0", client)
-            executer("delete from dossiertech where codeclient=@p0", client)
-            executer("delete from adresses where adr_code=@p0", client)
-            executer("delete from tiers where pcf_code=@p0", client)
+            effacerClient(client)
             executer("insert into tiers (pcf_code, pcf_rs) values (@p0, @p1)", client, "Client " & client)
             executer("insert into adresses (adr_tbl, adr_code, adr_numero, adr_title, adr_rs2, adr_cp, adr_ville) values ('PCF', @p0, '001', 'Site', 'Principal', '69002', 'Lyon')", client)
             For Each terminal In {imei, AUTRE_PDA}
@@ -40,20 +30,8 @@ Public Class WebServiceTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            f.Dispose()
-        Next
-        SQLCE.dbShared.Close()
+        fermer()
     End Sub
-
-    Private Function executer(ByVal sql As String, ByVal ParamArray valeurs() As Object) As Object
-        Dim cmd As SqlCeCommand = SQLCE.dbShared.CreateCommand()
-        cmd.CommandText = sql
-        For i As Integer = 0 To valeurs.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, valeurs(i))
-        Next
-        Return cmd.ExecuteScalar()
-    End Function
 
     ' Asks head office about the lock of the client's address 001 for a trade; gives the answer and
     ' the holder it tells.
@@ -76,38 +54,9 @@ Public Class WebServiceTests
         Return File.ReadAllLines(Path.Combine(HeadOfficeFixture.DataDir, "logaction.log")).Last()
     End Function
 
-    Private Shared Function ctl(Of T As Control)(ByVal f As Form, ByVal nom As String) As T
-        Return CType(f.Controls.Find(nom, True)(0), T)
-    End Function
-
-    Private Shared Function menu(ByVal f As Form, ByVal ParamArray chemin() As String) As MenuItem
-        Dim m As Menu = f.Menu
-        For Each texte In chemin
-            m = m.MenuItems.Cast(Of MenuItem)().First(Function(x) x.Text = texte)
-        Next
-        Return CType(m, MenuItem)
-    End Function
-
-    Private Shared Function ouverte(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T)().LastOrDefault()
-    End Function
-
-    ' The list of dossiers opened from the main screen, on the given dossier.
-    Private Shared Function liste(ByVal idDossier As Long) As frm_Dossiers
-        Dim main As New frm_Main()
-        menu(main, "Dossiers").PerformClick()
-        Dim l As frm_Dossiers = ouverte(Of frm_Dossiers)()
-        Dim grille As DataGrid = ctl(Of DataGrid)(l, "grid_Dossiers")
-        Dim vue As DataView = CType(grille.DataSource, DataView)
-        For i As Integer = 0 To vue.Count - 1
-            If vue(i)("Ref").ToString() = idDossier.ToString() Then grille.CurrentRowIndex = i
-        Next
-        Return l
-    End Function
-
     ' Ajouter from the list of dossiers: client, its address 001 and one trade, then Télécharger.
     Private Shared Sub ajouter(ByVal client As String, ByVal metier As String)
-        Dim l As frm_Dossiers = liste(0)
+        Dim l As frm_Dossiers = listeDossiers(0)
         menu(l, "Actions", "Ajouter").PerformClick()
         Dim a As frm_AddDossier = ouverte(Of frm_AddDossier)()
         ctl(Of ComboBox)(a, "lst_Client").SelectedValue = client
@@ -117,8 +66,8 @@ Public Class WebServiceTests
     End Sub
 
     Private Function dossierLocal(ByVal client As String, ByVal statut As String) As Long
-        executer("insert into dossiertech (codeclient, code_adresse, statut_dossier, date_statut, code_metier, code_docref, livraison, modeintervention, installationbonfonctionnement, installationconforme) values (@p0, '001', @p1, @p2, 'EXT', 'DOC1', 0, 0, 1, 1)", client, statut, New Date(2024, 6, 3))
-        Return CLng(executer("select max(id_dossier) from dossiertech where codeclient=@p0", client))
+        dossierLocal = nouveauDossier(client, "001", statut, New Date(2024, 6, 3), "EXT")
+        executer("update dossiertech set code_docref='DOC1', livraison=0, modeintervention=0, installationbonfonctionnement=1, installationconforme=1 where id_dossier=@p0", dossierLocal)
     End Function
 
     <Fact>
@@ -206,7 +155,7 @@ Public Class WebServiceTests
         Dim id As Long = dossierLocal(LIBRE, "OPENED")
         verrou("LOCK", LIBRE, imei, "EXT")
         Using boxes As New MessageBoxes("Yes")
-            menu(liste(id), "Actions", "Supprimer").PerformClick()
+            menu(listeDossiers(id), "Actions", "Supprimer").PerformClick()
             Assert.Equal({"Etes-vous sûr de vouloir supprimer ?"}, boxes.Texts)
         End Using
         Assert.Equal(0L, CLng(executer("select count(*) from dossiertech where id_dossier=@p0", id)))
@@ -219,7 +168,7 @@ Public Class WebServiceTests
         Dim id As Long = dossierLocal(LIBRE, "OPENED")
         verrou("LOCK", LIBRE, AUTRE_PDA, "EXT")
         Using boxes As New MessageBoxes("Yes")
-            menu(liste(id), "Actions", "Supprimer").PerformClick()
+            menu(listeDossiers(id), "Actions", "Supprimer").PerformClick()
             Assert.Equal(2, boxes.Texts.Count)
             Assert.StartsWith("Erreur lors du déverrouillage : terminal " & AUTRE_PDA, boxes.Texts(1))
         End Using
@@ -235,7 +184,7 @@ Public Class WebServiceTests
         executer("insert into intervention (id_l_invent, art_code, quantity) values (@p0, 'OPEXTVER', 1)", CLng(executer("select max(id_l_invent) from bvlinvent where codeclient=@p0", LIBRE)))
         verrou("LOCK", LIBRE, imei, "EXT")
         Using boxes As New MessageBoxes()
-            menu(liste(id), "Actions", "Envoyer si validé").PerformClick()
+            menu(listeDossiers(id), "Actions", "Envoyer si validé").PerformClick()
             ctl(Of Button)(ouverte(Of frm_SendDossier)(), "but_envoyer").PerformClick()
             Assert.Equal({"Transfert réussi"}, boxes.Texts)
         End Using
