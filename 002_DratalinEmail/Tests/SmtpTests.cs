@@ -1,6 +1,5 @@
 using System;
 using System.IO;
-using System.Net;
 using System.Net.Sockets;
 using System.Text;
 using System.Text.RegularExpressions;
@@ -10,11 +9,13 @@ namespace Dratalin.Email.Tests
 {
 	public class SmtpTests
 	{
-		static Smtp NewSmtp(int port, string attachment)
+		// Sent as the program sends: to mail.sender.example on port 25, which the hosts entry of
+		// stubs/run.sh maps to this machine.
+		static Smtp NewSmtp(string attachment)
 		{
 			return new Smtp
 			{
-				Server = "127.0.0.1", Port = port, UserName = "ticket@sender.example", Password = "secret",
+				Server = "mail.sender.example", UserName = "ticket@sender.example", Password = "secret",
 				To = "client@client.example", From = "agence@sender.example",
 				Subject = "Rapport", MessageText = "Envoi du rapport", Timeout = 5, Attachments = attachment
 			};
@@ -26,10 +27,10 @@ namespace Dratalin.Email.Tests
 			string folder = Path.Combine(Path.GetTempPath(), "smtp-test-" + Guid.NewGuid().ToString("N"));
 			string attachment = Path.Combine(Path.GetTempPath(), "rapport-" + Guid.NewGuid().ToString("N") + ".csv");
 			File.WriteAllText(attachment, "No matériel;Bâtiment;\r\nEXT-001;Atelier;\r\n", Encoding.UTF8);
-			TcpListener receiver = MailReceiver.Program.Start(0, folder);
+			TcpListener receiver = MailReceiver.Program.Start(25, folder);
 			try
 			{
-				NewSmtp(((IPEndPoint)receiver.LocalEndpoint).Port, attachment).Send();
+				NewSmtp(attachment).Send();
 
 				string eml = File.ReadAllText(Assert.Single(Directory.GetFiles(folder, "*.eml")));
 				Assert.Contains("client@client.example", eml);
@@ -50,12 +51,7 @@ namespace Dratalin.Email.Tests
 		[Fact]
 		public void SendThrowsWhenNoServerAnswers()
 		{
-			TcpListener free = new TcpListener(IPAddress.Loopback, 0);
-			free.Start();
-			int port = ((IPEndPoint)free.LocalEndpoint).Port;
-			free.Stop();
-
-			Assert.ThrowsAny<Exception>(() => NewSmtp(port, null).Send());
+			Assert.ThrowsAny<Exception>(() => NewSmtp(null).Send());
 		}
 	}
 }

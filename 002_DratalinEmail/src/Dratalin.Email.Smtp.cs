@@ -21,8 +21,6 @@ namespace Dratalin.Email
 		public int Timeout { get; set; } = 30;
 		/// <summary>Path of the file to attach; none when empty.</summary>
 		public string Attachments { get; set; }
-		/// <summary>Port of the server; 25 unless set.</summary>
-		public int Port { get; set; } = 25;
 
 		/// <summary>
 		/// Sends the message; any failure (no server, refused address, missing file) is thrown.
@@ -30,7 +28,7 @@ namespace Dratalin.Email
 		public void Send()
 		{
 			using (MailMessage message = new MailMessage(From, To, Subject, MessageText))
-			using (SmtpClient client = new SmtpClient(Server, Port))
+			using (SmtpClient client = new SmtpClient(Server, 25))
 			{
 				if (!string.IsNullOrEmpty(Attachments))
 					message.Attachments.Add(new Attachment(Attachments));

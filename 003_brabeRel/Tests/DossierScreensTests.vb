@@ -99,6 +99,18 @@ Public Class DossierScreensTests
         Assert.Equal("Dossiers Essai|001|Ouvert|" & Format(Now, "dd/MM/yy") & "|EXT", ligne(l))
     End Sub
 
+    ' On an empty list, Accéder says there is no current dossier and the list stays open.
+    <Fact>
+    Public Sub Acceder_OnAnEmptyList_SaysThereIsNoCurrentDossier()
+        Dim l As frm_Dossiers = listeDossiers(idDossier)
+        l.afficherDossiers("OPENED", l.fen_appelante_)
+        Using boxes As New MessageBoxes()
+            menu(l, "Actions", "Accéder").PerformClick()
+            Assert.Equal({"Pas de dossier courant"}, boxes.Texts)
+        End Using
+        Assert.Null(ouverte(Of frm_Dossier)())
+    End Sub
+
     <Fact>
     Public Sub Precedent_RefreshesTheMainScreenAndCloses()
         Dim l As frm_Dossiers = listeDossiers(idDossier)

@@ -1,6 +1,4 @@
-Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 
 ''' <summary>
@@ -15,7 +13,7 @@ Public Class SendToClientTests
     Private Const CLIENT As String = "SENDCL01"
     Private ReadOnly idDossier As Long
     Private ReadOnly recus As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
-    Private ReadOnly receiver As TcpListener = MailReceiver.Program.Start(0, recus)
+    Private ReadOnly receiver As TcpListener = MailReceiver.Program.Start(25, recus)
 
     ' Two extinguishers and one lighting unit at address 001, and an EXT dossier for the address.
     Public Sub New()
@@ -38,17 +36,13 @@ Public Class SendToClientTests
         Directory.Delete(recus, True)
     End Sub
 
-    ' The sending screen as "Transmettre au client" opens it on this test's dossier. Its mail
-    ' component keeps the form's server name and is only sent to the receiver's port.
+    ' The sending screen as "Transmettre au client" opens it on this test's dossier.
     Private Function envoi() As frm_SendToClient
         Using boxes As New MessageBoxes()
             menu(listeDossiers(idDossier), "Actions", "Transmettre au client").PerformClick()
             Assert.Empty(boxes.Texts)
         End Using
-        Dim f As frm_SendToClient = ouverte(Of frm_SendToClient)()
-        Dim smtp As Dratalin.Email.Smtp = CType(f.GetType().GetProperty("Smtp1", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), Dratalin.Email.Smtp)
-        smtp.Port = CType(receiver.LocalEndpoint, IPEndPoint).Port
-        Return f
+        Return ouverte(Of frm_SendToClient)()
     End Function
 
     ' Clicks Envoyer; gives the texts of the message boxes shown.

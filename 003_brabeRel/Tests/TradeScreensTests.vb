@@ -256,6 +256,14 @@ Public Class TradeScreensTests
         Assert.False(f.IsDisposed)
         Assert.Equal(0L, CLng(executer("select count(*) from bvlinvent where codeclient=@p0 and num_ext='C2'", CLIENT)))
     End Sub
+    ' "-" under a new column's interventions, which hold nothing yet, removes nothing.
+    <Fact>
+    Public Sub CS_New_RemoveWithNoIntervention_DoesNothing()
+        Dim f As frm_MaterielCS = nouveau(Of frm_MaterielCS)(listeMateriels(dossiers("CS")))
+        Dim avant As Long = CLng(executer("select count(*) from intervention"))
+        cliquer(f, "but_del")
+        Assert.Equal(avant, CLng(executer("select count(*) from intervention")))
+    End Sub
     ' The inlet is stored as its article code and shown as its list entry; a column with none
     ' shows none and keeps none.
     <Fact>

@@ -230,8 +230,8 @@ Public Class frm_Dossiers
 
         datav = CType(grid_Dossiers.DataSource, DataView)
         datat = datav.ToTable
-        ' CurrentRowIndex is -1 when the grid has no current row.
-        If grid_Dossiers.CurrentRowIndex <> -1 Then
+        ' CurrentRowIndex is -1 when the grid has no current row; Mono's grid answers 0 on an empty list.
+        If grid_Dossiers.CurrentRowIndex <> -1 AndAlso datat.Rows.Count > 0 Then
 
             If dossier_.charger(datat.Rows(grid_Dossiers.CurrentRowIndex)(0)) Then
                 ' Opening a PENDING file moves it to OPENED, dated now, and saves it before the
@@ -274,7 +274,7 @@ Public Class frm_Dossiers
 
         datav = CType(grid_Dossiers.DataSource, DataView)
         datat = datav.ToTable
-        If grid_Dossiers.CurrentRowIndex <> -1 Then
+        If grid_Dossiers.CurrentRowIndex <> -1 AndAlso datat.Rows.Count > 0 Then
 
             ' idDossier is set only when there is a current row, and the check below repeats the
             ' same condition.
@@ -283,7 +283,7 @@ Public Class frm_Dossiers
 
 
 
-        If grid_Dossiers.CurrentRowIndex <> -1 Then
+        If grid_Dossiers.CurrentRowIndex <> -1 AndAlso datat.Rows.Count > 0 Then
 
             If dossier_.charger(idDossier) Then
                 ' Only VALIDATED files can be sent.
@@ -315,7 +315,7 @@ Public Class frm_Dossiers
 
         datav = CType(grid_Dossiers.DataSource, DataView)
         datat = datav.ToTable
-        If grid_Dossiers.CurrentRowIndex <> -1 Then
+        If grid_Dossiers.CurrentRowIndex <> -1 AndAlso datat.Rows.Count > 0 Then
 
             If dossier_.charger(datat.Rows(grid_Dossiers.CurrentRowIndex)(0)) Then
                 If Trim(dossier_.statutDossier) = "PENDING" Then
@@ -374,13 +374,13 @@ Public Class frm_Dossiers
         datav = CType(grid_Dossiers.DataSource, DataView)
         datat = datav.ToTable
 
-        If grid_Dossiers.CurrentRowIndex <> -1 Then
+        If grid_Dossiers.CurrentRowIndex <> -1 AndAlso datat.Rows.Count > 0 Then
             idDossier = datat.Rows(grid_Dossiers.CurrentRowIndex)(0)
         End If
 
 
 
-        If grid_Dossiers.CurrentRowIndex <> -1 Then
+        If grid_Dossiers.CurrentRowIndex <> -1 AndAlso datat.Rows.Count > 0 Then
 
             If dossier_.charger(idDossier) Then
                 servLogAction_.sendLogAction(dossier_.codeClient, dossier_.codeAdresse, dossier_.codeMetier, "DEL-DOSSIER", "START")
@@ -427,7 +427,7 @@ Public Class frm_Dossiers
 
         datav = CType(grid_Dossiers.DataSource, DataView)
         datat = datav.ToTable
-        If grid_Dossiers.CurrentRowIndex <> -1 Then
+        If grid_Dossiers.CurrentRowIndex <> -1 AndAlso datat.Rows.Count > 0 Then
 
             ' The file is loaded only to check that it exists; only its id is passed on.
             If dossier_.charger(datat.Rows(grid_Dossiers.CurrentRowIndex)(0)) Then

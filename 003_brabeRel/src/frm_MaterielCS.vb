@@ -472,10 +472,11 @@ Public Class frm_MaterielCS
         Dim DataView1 As New DataView
         Dim mydatatable As DataTable
         DataView1 = grid_intervention.DataSource
+        If DataView1 Is Nothing Then Exit Sub
         mydatatable = DataView1.ToTable
         Dim newQUantite As String
         Dim linterv As New clsIntervention
-        If grid_intervention.CurrentRowIndex <> -1 Then
+        If grid_intervention.CurrentRowIndex <> -1 AndAlso mydatatable.Rows.Count > 0 Then
             ' ToTable copies the rows in the view's current order, so CurrentRowIndex points at
             ' the same row in the copy.
             If linterv.charger(mydatatable.Rows(grid_intervention.CurrentRowIndex).Item(0)) Then
@@ -501,9 +502,10 @@ Public Class frm_MaterielCS
         Dim DataView1 As New DataView
         Dim mydatatable As DataTable
         DataView1 = grid_intervention.DataSource
+        If DataView1 Is Nothing Then Exit Sub
         mydatatable = DataView1.ToTable
         Dim linterv As New clsIntervention
-        If grid_intervention.CurrentRowIndex <> -1 Then
+        If grid_intervention.CurrentRowIndex <> -1 AndAlso mydatatable.Rows.Count > 0 Then
             If linterv.charger(mydatatable.Rows(grid_intervention.CurrentRowIndex).Item(0)) Then
                 linterv.delete()
                 grid_intervention_charge()

@@ -439,11 +439,12 @@ Public Class frm_MaterielEALVO
         Dim dataview As DataView
         dataview = New DataView
         dataview = grid_intervention.DataSource
+        If dataview Is Nothing Then Exit Sub
         table = dataview.ToTable
         Dim lintervention As clsIntervention
         lintervention = New clsIntervention
 
-        If grid_intervention.CurrentRowIndex <> -1 Then
+        If grid_intervention.CurrentRowIndex <> -1 AndAlso table.Rows.Count > 0 Then
             If lintervention.charger(table.Rows(grid_intervention.CurrentRowIndex).Item(0)) Then
                 Dim aux As String
                 aux = InputBox("Quantité", "Modification de la quantité", lintervention.quantite.ToString)
@@ -467,11 +468,12 @@ Public Class frm_MaterielEALVO
         Dim dataview As DataView
         dataview = New DataView
         dataview = grid_intervention.DataSource
+        If dataview Is Nothing Then Exit Sub
         table = dataview.ToTable
         Dim lintervention As clsIntervention
         lintervention = New clsIntervention
 
-        If grid_intervention.CurrentRowIndex <> -1 Then
+        If grid_intervention.CurrentRowIndex <> -1 AndAlso table.Rows.Count > 0 Then
             If lintervention.charger(table.Rows(grid_intervention.CurrentRowIndex).Item(0)) Then
                 lintervention.delete()
                 grid_intervention_charge()

@@ -150,7 +150,6 @@ Public Class frm_MaterielFiche
         Me.AutoScroll = True
         Me.ClientSize = New System.Drawing.Size(240, 400)
         Me.ControlBox = False
-        Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Me.Menu = mainMenu1
         Me.ResumeLayout(False)
     End Sub
@@ -222,8 +221,6 @@ Public Class frm_MaterielFiche
             End If
             init_()
             afficher_materiel()
-            ' At the top left and no taller than the screen, as on the handheld: the rest scrolls.
-            Me.Height = Math.Min(Me.Height, Screen.PrimaryScreen.WorkingArea.Height)
             Me.Show()
             fld_CBar.Focus()
         Catch ex As Exception
@@ -453,7 +450,7 @@ Public Class frm_MaterielFiche
     Private Sub but_del_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_del.Click
         Dim vue As DataView = grid_intervention.DataSource
         Dim lintervention As New clsIntervention
-        If grid_intervention.CurrentRowIndex <> -1 AndAlso lintervention.charger(vue(grid_intervention.CurrentRowIndex)("id_intervention")) Then
+        If grid_intervention.CurrentRowIndex <> -1 AndAlso vue.Count > 0 AndAlso lintervention.charger(vue(grid_intervention.CurrentRowIndex)("id_intervention")) Then
             lintervention.delete()
             grid_intervention_charge()
         End If

@@ -571,11 +571,12 @@ Partial Public Class frm_MaterielRIA
         Dim ladata As New DataView
         Dim table As DataTable
         ladata = grid_intervention.DataSource
+        If ladata Is Nothing Then Exit Sub
         table = ladata.ToTable()
 
         Dim lintervention As New clsIntervention
 
-        If Not grid_intervention.CurrentRowIndex = -1 Then
+        If Not grid_intervention.CurrentRowIndex = -1 AndAlso table.Rows.Count > 0 Then
 
             If lintervention.charger(table.Rows(grid_intervention.CurrentRowIndex).Item(0)) = True Then
                 Dim qte As String = InputBox("Quantité", "Modification de la quantité", lintervention.quantite.ToString)
@@ -599,11 +600,12 @@ Partial Public Class frm_MaterielRIA
         Dim ladata As New DataView
         Dim table As DataTable
         ladata = grid_intervention.DataSource
+        If ladata Is Nothing Then Exit Sub
         table = ladata.ToTable()
 
         Dim lintervention As New clsIntervention
 
-        If Not grid_intervention.CurrentRowIndex = -1 Then
+        If Not grid_intervention.CurrentRowIndex = -1 AndAlso table.Rows.Count > 0 Then
 
             If lintervention.charger(table.Rows(grid_intervention.CurrentRowIndex).Item(0)) = True Then
                 lintervention.delete()

@@ -563,7 +563,7 @@ Public Class frm_MaterielSDH
         ' no sort or filter.
         table = dv.ToTable
         Dim elmtofintervention As New clsIntervention
-        If (Not (grid_intervention.CurrentRowIndex = -1) AndAlso elmtofintervention.charger(table.Rows(Me.grid_intervention.CurrentRowIndex)(0))) Then
+        If (Not (grid_intervention.CurrentRowIndex = -1) AndAlso table.Rows.Count > 0 AndAlso elmtofintervention.charger(table.Rows(Me.grid_intervention.CurrentRowIndex)(0))) Then
             val = InputBox("Quantité", "Modification de la quantité", elmtofintervention.quantite.ToString)
             ' An empty or cancelled answer leaves the quantity unchanged.
             If Not Trim(val) = "" Then
@@ -583,7 +583,7 @@ Public Class frm_MaterielSDH
         Dim elmtofintervention As New clsIntervention
         ' Deletion happens only when the id in column 0 still loads a record. No confirmation is
         ' asked.
-        If (Not (grid_intervention.CurrentRowIndex = -1) AndAlso elmtofintervention.charger(table.Rows(Me.grid_intervention.CurrentRowIndex)(0))) Then
+        If (Not (grid_intervention.CurrentRowIndex = -1) AndAlso table.Rows.Count > 0 AndAlso elmtofintervention.charger(table.Rows(Me.grid_intervention.CurrentRowIndex)(0))) Then
             elmtofintervention.delete()
             grid_intervention_charge()
         End If

@@ -400,7 +400,7 @@ Public Class frm_Materiels
         dv = grid_Materiels.DataSource
         dt = dv.ToTable
 
-        If grid_Materiels.CurrentRowIndex <> -1 Then
+        If grid_Materiels.CurrentRowIndex <> -1 AndAlso dt.Rows.Count > 0 Then
             ' Nothing opens when the item can no longer be loaded.
             If lemat.charger(dt.Rows(grid_Materiels.CurrentRowIndex).Item(0)) Then
 
@@ -779,7 +779,7 @@ Public Class frm_Materiels
 
         dv = grid_Materiels.DataSource
         dt = dv.ToTable
-        If grid_Materiels.CurrentRowIndex <> -1 Then
+        If grid_Materiels.CurrentRowIndex <> -1 AndAlso dt.Rows.Count > 0 Then
 
             ' Any answer other than No goes ahead with the delete.
             If MsgBox("Etes-vous sûr de vouloir supprimer ?", MsgBoxStyle.YesNo) <> MsgBoxResult.No Then
