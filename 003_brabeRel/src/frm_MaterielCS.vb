@@ -108,6 +108,7 @@ Public Class frm_MaterielCS
                     End If
                     lbl_comp.Visible = True
                 End If
+                grid_intervention_charge()
                 lemateriel.codeClient = vcodeClient
                 lemateriel.codeAdresse = vcodeAdresse
                 lemateriel.miseEnService = Year(Now())
@@ -472,7 +473,6 @@ Public Class frm_MaterielCS
         Dim DataView1 As New DataView
         Dim mydatatable As DataTable
         DataView1 = grid_intervention.DataSource
-        If DataView1 Is Nothing Then Exit Sub
         mydatatable = DataView1.ToTable
         Dim newQUantite As String
         Dim linterv As New clsIntervention
@@ -502,7 +502,6 @@ Public Class frm_MaterielCS
         Dim DataView1 As New DataView
         Dim mydatatable As DataTable
         DataView1 = grid_intervention.DataSource
-        If DataView1 Is Nothing Then Exit Sub
         mydatatable = DataView1.ToTable
         Dim linterv As New clsIntervention
         If grid_intervention.CurrentRowIndex <> -1 AndAlso mydatatable.Rows.Count > 0 Then

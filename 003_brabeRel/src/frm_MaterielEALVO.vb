@@ -74,10 +74,10 @@ Public Class frm_MaterielEALVO
                     lst_Obs.Text = ""
                 End If
             Else
+                grid_intervention_charge()
                 ' A new component takes building, level and location from its parent when these
                 ' are not blank. idParent stores the parent's idUnique.
                 If estEnfant = True Then
-                    grid_intervention_charge()
                     lemateriel.estEnfant = True
                     lematerielparent.charger(idMaterielParent)
                     lemateriel.idParent = lematerielparent.idUnique
@@ -439,7 +439,6 @@ Public Class frm_MaterielEALVO
         Dim dataview As DataView
         dataview = New DataView
         dataview = grid_intervention.DataSource
-        If dataview Is Nothing Then Exit Sub
         table = dataview.ToTable
         Dim lintervention As clsIntervention
         lintervention = New clsIntervention
@@ -468,7 +467,6 @@ Public Class frm_MaterielEALVO
         Dim dataview As DataView
         dataview = New DataView
         dataview = grid_intervention.DataSource
-        If dataview Is Nothing Then Exit Sub
         table = dataview.ToTable
         Dim lintervention As clsIntervention
         lintervention = New clsIntervention

@@ -126,6 +126,7 @@ Partial Public Class frm_MaterielRIA
                     lbl_comp.Visible = True
                 End If
 
+                grid_intervention_charge()
                 lemateriel.codeClient = vcodeClient
                 lemateriel.codeAdresse = vcodeAdresse
                 lemateriel.miseEnService = Year(Now)
@@ -571,7 +572,6 @@ Partial Public Class frm_MaterielRIA
         Dim ladata As New DataView
         Dim table As DataTable
         ladata = grid_intervention.DataSource
-        If ladata Is Nothing Then Exit Sub
         table = ladata.ToTable()
 
         Dim lintervention As New clsIntervention
@@ -600,7 +600,6 @@ Partial Public Class frm_MaterielRIA
         Dim ladata As New DataView
         Dim table As DataTable
         ladata = grid_intervention.DataSource
-        If ladata Is Nothing Then Exit Sub
         table = ladata.ToTable()
 
         Dim lintervention As New clsIntervention

@@ -125,6 +125,7 @@ Public Class frm_MaterielSDH
                     lbl_comp.Visible = True
                 End If
 
+                grid_intervention_charge()
                 lemateriel.codeClient = vcodeClient
                 lemateriel.codeAdresse = vcodeAdresse
                 ' A new record defaults to the current year, which sauver later reads back from
