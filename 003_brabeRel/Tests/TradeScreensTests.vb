@@ -264,6 +264,23 @@ Public Class TradeScreensTests
         cliquer(f, "but_del")
         Assert.Equal(avant, CLng(executer("select count(*) from intervention")))
     End Sub
+    ' "+" on a new column whose save is refused (no type yet) stops at that message and stores no
+    ' operation; once a type is chosen, Valider stores the column.
+    <Fact>
+    Public Sub CS_New_AddBeforeTheTypeIsChosen_StoresNothingUntilValider()
+        Dim f As frm_MaterielCS = nouveau(Of frm_MaterielCS)(listeMateriels(dossiers("CS")))
+        Dim avant As Long = CLng(executer("select count(*) from intervention"))
+        saisir(f, "fld_numExt", "C3")
+        saisir(f, "lst_articles", "Essai colonne:OPCSESS")
+        Using boxes As New MessageBoxes()
+            cliquer(f, "but_Add")
+            Assert.Equal({"Type obligatoire"}, boxes.Texts)
+        End Using
+        Assert.Equal(avant, CLng(executer("select count(*) from intervention")))
+        saisir(f, "lst_Type", "CSCOL:Colonne sèche")
+        cliquer(f, "but_sauver")
+        Assert.Equal(1L, CLng(executer("select count(*) from bvlinvent where codeclient=@p0 and num_ext='C3'", CLIENT)))
+    End Sub
     ' The inlet is stored as its article code and shown as its list entry; a column with none
     ' shows none and keeps none.
     <Fact>

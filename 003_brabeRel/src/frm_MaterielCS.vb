@@ -361,7 +361,7 @@ Public Class frm_MaterielCS
         ' saved first, and idMateriel switches to that id so the grid reload queries the right
         ' rows.
         If newMateriel Then
-            sauver()
+            If Not sauver() Then Exit Sub
             idMateriel = lemateriel.idLInvent
             newMateriel = False
 

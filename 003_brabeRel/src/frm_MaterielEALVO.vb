@@ -323,7 +323,7 @@ Public Class frm_MaterielEALVO
         Dim lintervention As clsIntervention
 
         If newMateriel = True Then
-            sauver()
+            If Not sauver() Then Exit Sub
             idMateriel = lemateriel.idLInvent
             newMateriel = False
         End If

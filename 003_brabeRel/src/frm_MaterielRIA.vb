@@ -444,7 +444,7 @@ Partial Public Class frm_MaterielRIA
     ''' </summary>
     Private Sub but_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_Add.Click
         If newMateriel = True Then
-            sauver(True)
+            If Not sauver(True) Then Exit Sub
             idMateriel = lemateriel.idLInvent
             newMateriel = False
 

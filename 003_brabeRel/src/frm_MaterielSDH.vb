@@ -405,7 +405,7 @@ Public Class frm_MaterielSDH
         'sauvegarde du matériel = > sauver
         '
         If newMateriel Then
-            sauver()
+            If Not sauver() Then Exit Sub
             ' grid_intervention_charge filters on idMateriel, so it must take the id assigned by
             ' the insert before any operation is listed.
             idMateriel = lemateriel.idLInvent
