@@ -90,12 +90,20 @@ namespace ValtaFenControls.Tests
             var image = new Bitmap(9, 9);
             using (var g = Graphics.FromImage(image)) { g.Clear(Color.White); g.FillRectangle(Brushes.Red, 3, 3, 3, 3); }
             var b = new Button { Image = image };
+            var events = new List<string>();
+            b.MouseDown += (s, e) => events.Add("down");
+            b.MouseUp += (s, e) => events.Add("up");
 
             Bitmap up = b.Draw();
             b.Down();
             Bitmap down = b.Draw();
             b.Up();
             Bitmap again = b.Draw();
+            b.Size = new Size(30, 30);
+            Bitmap larger = b.Draw();
+
+            Assert.Equal(new[] { "down", "up" }, events);
+            Assert.Equal(Color.Black.ToArgb(), larger.GetPixel(29, 29).ToArgb());
 
             Assert.Equal(Color.Black.ToArgb(), up.GetPixel(0, 0).ToArgb());
             Assert.Equal(Color.Red.ToArgb(), up.GetPixel(10, 10).ToArgb());

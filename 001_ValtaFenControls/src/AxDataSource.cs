@@ -670,7 +670,7 @@ namespace ValtaFen.Controls
                 layouted_fast_flag = false;
             }
 
-            m();
+            if (m != null) m();
         }
 
         /// <summary>
@@ -762,8 +762,8 @@ namespace ValtaFen.Controls
                 R.FilteredOut = false;
                 R.GroupIndex = -1;
 
-                int height;
-                k(c, out height);
+                int height = 0;
+                if (k != null) k(c, out height);
                 R.Height = height;
                 R.YPosition = 0;
 
@@ -868,7 +868,7 @@ namespace ValtaFen.Controls
                 {
                     O.StringValue = Value;
                     RefreshAll();
-                    l();
+                    if (l != null) l();
                     return;
                 }
 

@@ -268,7 +268,8 @@ namespace ValtaFen.Controls
                 // Reset the clip to the whole control so the copy is not cut by an earlier clipped
                 // redraw.
                 GBuff.Clip.Dispose();
-                GBuff.Clip = new Region(new Rectangle(0, 0, base.Width, base.Height));
+                using (Region clip = new Region(new Rectangle(0, 0, base.Width, base.Height)))
+                    GBuff.Clip = clip;
 
                 GBuff.DrawImage(Buff, new Rectangle(0, 0, base.Width - dx - 1, base.Height), new Rectangle(dx, 0, base.Width - dx - 1, base.Height), GraphicsUnit.Pixel);
                 CLIPPING_RECT = new Rectangle(base.Width - dx - 2, 0, dx + 2, base.Height);
@@ -288,7 +289,8 @@ namespace ValtaFen.Controls
                 // A zero or negative dx moves the content right by -dx. The exposed strip is the
                 // left -dx + 2 pixels.
                 GBuff.Clip.Dispose();
-                GBuff.Clip = new Region(base.ClientRectangle);
+                using (Region clip = new Region(base.ClientRectangle))
+                    GBuff.Clip = clip;
 
                 GBuff.DrawImage(Buff, new Rectangle(-dx, 0, base.Width + dx - 1, base.Height), new Rectangle(0, 0, base.Width + dx - 1, base.Height), GraphicsUnit.Pixel);
                 CLIPPING_RECT = new Rectangle(0, 0, (-dx) + 2, base.Height);
@@ -659,9 +661,12 @@ namespace ValtaFen.Controls
                 {
                     focus = true;
                 }
-                Controls.Remove(Editor.editor);
-                Editor.editor.Dispose();
+                // Cleared before the removal: losing focus there calls UnPlaceEditor again, which
+                // then finds no editor to remove.
+                var editor = Editor.editor;
                 Editor.editor = null;
+                Controls.Remove(editor);
+                editor.Dispose();
                 if (focus)
                 {
                     this.Focus();
@@ -927,9 +932,11 @@ namespace ValtaFen.Controls
         private void ColResize(int mx)
         {
             GBuffRes.DrawImage(Buff, 0, 0);
-            System.Drawing.Pen p = new Pen(Color.Black);
-            p.Width = 2;
-            GBuffRes.DrawLine(p, mx, 0, mx, base.ClientSize.Height - 1);
+            using (System.Drawing.Pen p = new Pen(Color.Black))
+            {
+                p.Width = 2;
+                GBuffRes.DrawLine(p, mx, 0, mx, base.ClientSize.Height - 1);
+            }
 
             UseRes = true;
             Changed = false;

@@ -42,7 +42,12 @@ namespace ValtaFen.Controls
         
         protected override void OnPaint(PaintEventArgs e)
         {
-            // This paint routine is double-buffered.
+            // This paint routine is double-buffered; the buffer follows the control's size.
+            if (m_bmpOffscreen != null && m_bmpOffscreen.Size != this.ClientSize)
+            {
+                m_bmpOffscreen.Dispose();
+                m_bmpOffscreen = null;
+            }
             if(m_bmpOffscreen == null)
                  m_bmpOffscreen = new Bitmap(this.ClientSize.Width, this.ClientSize.Height);
 
@@ -65,6 +70,7 @@ namespace ValtaFen.Controls
                 bobj = new SolidBrush(SystemColors.ControlDarkDark);
             }
             g.FillRectangle(bobj, this.ClientRectangle);
+            bobj.Dispose();
             
 
             int x, y;
@@ -104,6 +110,7 @@ namespace ValtaFen.Controls
                     ImgAtt.SetColorKey(BackgroundImageColor(image), BackgroundImageColor(image));
                     g.DrawImage(image,rectImage,0,0,image.Width,image.Height, GraphicsUnit.Pixel, ImgAtt);   
                 } 
+                ImgAtt.Dispose();
                 
             }
 
@@ -116,8 +123,10 @@ namespace ValtaFen.Controls
                 // keeps the right and bottom edges visible.
                 tRect.Width -=1;
                 tRect.Height -=1;
-                g.DrawRectangle(new Pen(Color.Black),tRect);
+                using (Pen pen = new Pen(Color.Black))
+                    g.DrawRectangle(pen, tRect);
             }
+            g.Dispose();
 
             // Draw the whole bitmap to the screen.
             e.Graphics.DrawImage(m_bmpOffscreen, 0, 0);
@@ -137,21 +146,22 @@ namespace ValtaFen.Controls
         {
             bPushed = true;
             this.Invalidate();
+            base.OnMouseDown(e);
         }
 
         protected override void OnMouseUp(MouseEventArgs e)
         {
             bPushed = false;
             this.Invalidate();
+            base.OnMouseUp(e);
         }
 
         private Color BackgroundImageColor(Image image)
         {
             // Copies the image into a Bitmap because GetPixel is only available on Bitmap, not
             // Image.
-            Bitmap img = new Bitmap(image);
-            
-            return img.GetPixel(0,0);
+            using (Bitmap img = new Bitmap(image))
+                return img.GetPixel(0,0);
             
         }
 

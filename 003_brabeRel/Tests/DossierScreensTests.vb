@@ -134,6 +134,8 @@ Public Class DossierScreensTests
         taper(dossier(), "lbl_client")
         Assert.Equal({CLIENT, "Dossiers Essai", "2 rue du Test", "BP 7", "69001", "Lyon", "0400000000", "essai@client.example"},
                      textes(ouverte(Of frm_Client)(), "lbl_codeclient", "lbl_nomclient", "lbl_adresse1", "lbl_adresse2", "lbl_cp", "lbl_ville", "lbl_telephone1", "lbl_email"))
+        ' the e-mail on the row of its caption, not over the fax's
+        Assert.Equal(ctl(Of Label)(ouverte(Of frm_Client)(), "Label6").Top, ctl(Of Label)(ouverte(Of frm_Client)(), "lbl_email").Top)
     End Sub
 
     <Fact>
@@ -165,6 +167,16 @@ Public Class DossierScreensTests
         Assert.Equal({"Recharge extincteur|2", "Vérification extincteur|1"}, lignesSansCode(s, "grid_intervention"))
         Assert.Equal({"Extincteur poudre 6 kg|1"}, lignesSansCode(s, "grid_materiels"))
         Assert.Equal({"Goupille changée"}, lignesSansCode(s, "grid_remarques"))
+    End Sub
+
+    ' A verified item with no observations at all adds no remark and loses none of the others.
+    <Fact>
+    Public Sub Synthese_NullObservations_KeepsTheOtherRemarks()
+        materiel("EXP6", 1, "", Nothing)
+        Using boxes As New MessageBoxes()
+            Assert.Equal({"Goupille changée"}, lignesSansCode(synthese(dossier()), "grid_remarques"))
+            Assert.Empty(boxes.Texts)
+        End Using
     End Sub
 
     <Fact>

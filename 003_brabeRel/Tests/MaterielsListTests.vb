@@ -225,6 +225,38 @@ Public Class MaterielsListTests
         Assert.Equal(f.lemateriel.idLInvent, f.fenNewComposant.idMaterielParent)
     End Sub
 
+    ' An operation typed as its bare code is added under that code; a new component keeps its
+    ' parent's place when its boxes get the focus; a blank year is saved as 0.
+    <Fact>
+    Public Sub EALVO_BareCode_ComponentsPlace_BlankYear()
+        Dim f = fiche(listeMateriels(idDossier), "RIA-7")
+        ctl(Of ComboBox)(f, "lst_articles").Text = "OPTEST"
+        ctl(Of Button)(f, "but_Add").PerformClick()
+        Assert.Equal(1, CInt(executer("select count(*) from intervention where art_code='OPTEST'")))
+        Using New MessageBoxes()
+            menu(f, "Actions", "Créer un sous-composant").PerformClick()
+        End Using
+        Dim boites() As String = {"lst_Batiment", "lst_Niveau", "lst_localisation"}
+        For Each nom In boites
+            GetType(Control).GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl(Of Control)(f.fenNewComposant, nom), {EventArgs.Empty})
+        Next
+        Assert.Equal({"A", "1er étage", "Hall"}, textes(f.fenNewComposant, boites))
+        ctl(Of ComboBox)(f, "lst_MiseEnService").Text = ""
+        ctl(Of Button)(f, "but_sauver").PerformClick()
+        Assert.Equal(0, CInt(executer("select mise_en_service from bvlinvent where cbar='RIA-7'")))
+    End Sub
+
+    ' The list moves to the row of an id, and stops on its last row when the id is not there.
+    <Fact>
+    Public Sub ScrollToRow_FindsTheRow_OrStopsOnTheLast()
+        Dim f = listeMateriels(idDossier)
+        Dim grille = ctl(Of DataGrid)(f, "grid_Materiels")
+        f.scrollToRow(CLng(executer("select id_l_invent from bvlinvent where codeclient='MATL1' and num_ext='1'")))
+        Assert.Equal(1, grille.CurrentRowIndex)
+        f.scrollToRow(-1)
+        Assert.Equal(2, grille.CurrentRowIndex)
+    End Sub
+
     ' "Valider + Nouveau" saves, then leaves the screen ready for the next new equipment.
     <Fact>
     Public Sub EALVO_SaveAndNew_ChainsToANewOne()

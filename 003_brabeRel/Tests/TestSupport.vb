@@ -41,6 +41,65 @@ Public Class MessageBoxes
 End Class
 
 ''' <summary>
+''' Answers the input boxes (InputBox) that the code under test shows, each with the next text
+''' queued in the constructor, then OK.
+''' </summary>
+Public Class InputBoxes
+    Implements IDisposable
+
+    Private ReadOnly answers As Queue(Of String)
+    Private WithEvents timer As New Timer With {.Interval = 100}
+
+    Public Sub New(ByVal ParamArray answers() As String)
+        Me.answers = New Queue(Of String)(answers)
+        timer.Start()
+    End Sub
+
+    Private Sub timer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles timer.Tick
+        For Each f As Form In Application.OpenForms
+            Dim saisie As TextBox = f.Controls.OfType(Of TextBox)().FirstOrDefault()
+            If f.Visible AndAlso f.GetType().Assembly IsNot GetType(frm_Main).Assembly AndAlso saisie IsNot Nothing AndAlso answers.Count > 0 Then
+                saisie.Text = answers.Dequeue()
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                Exit For
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        timer.Stop()
+        timer.Dispose()
+    End Sub
+End Class
+
+''' <summary>
+''' A head-office service out of reach while it lives: the requests to its address go to a closed
+''' port instead.
+''' </summary>
+Public Class Coupure
+    Implements Net.IWebRequestCreate, IDisposable
+
+    Private Shared ReadOnly coupees As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+    Private ReadOnly url As String
+
+    Public Sub New(ByVal url As String)
+        Me.url = url
+        ' A second registration of the same address is refused and keeps the first, which reads
+        ' the same set. Mono looks prefixes up in lower case.
+        Net.WebRequest.RegisterPrefix(url.ToLowerInvariant(), Me)
+        coupees.Add(url)
+    End Sub
+
+    Public Function Create(ByVal uri As Uri) As Net.WebRequest Implements Net.IWebRequestCreate.Create
+        Return Net.WebRequest.CreateDefault(If(coupees.Contains(uri.AbsoluteUri), New Uri("http://127.0.0.1:1/"), uri))
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        coupees.Remove(url)
+    End Sub
+End Class
+
+''' <summary>
 ''' What the test classes share: the local database they work on, and the program's screens,
 ''' found and worked through as a user does.
 ''' </summary>

@@ -39,6 +39,11 @@ Public Class TradeScreensTests
         ctl(Of CheckBox)(f, nom).Checked = True
     End Sub
 
+    ' The box gets the focus, as a tap on it gives.
+    Private Shared Sub focus(ByVal f As Form, ByVal nom As String)
+        GetType(Control).GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl(Of Control)(f, nom), {EventArgs.Empty})
+    End Sub
+
     ' The answers a RIA needs before it can be saved.
     Private Shared Sub remplirRIA(ByVal f As Form)
         saisir(f, "lst_Type", "RIA25:RIA DN 25")
@@ -281,6 +286,66 @@ Public Class TradeScreensTests
         cliquer(f, "but_sauver")
         Assert.Equal(1L, CLng(executer("select count(*) from bvlinvent where codeclient=@p0 and num_ext='C3'", CLIENT)))
     End Sub
+    ' A new component opens on its parent's place (a CS outlet on its column's, not on the default
+    ' "Escalier"), and keeps it, or what is typed, when its boxes get the focus.
+    <Fact>
+    Public Sub SousComposant_KeepsItsPlace_WhenItsBoxesGetTheFocus()
+        executer("update bvlinvent set localisation='Gaine' where id_l_invent=@p0", cs)
+        For Each ecran In {Tuple.Create("RIA", ria, "Actions", "RDC|Hall"), Tuple.Create("SDH", sdh, "Actions", "RDC|Hall"),
+                           Tuple.Create("PCF", pcf, "Actions", "RDC|Hall"), Tuple.Create("CS", cs, "Action", "5|Gaine")}
+            Dim f As Form = ouvrir(Of Form)(listeMateriels(dossiers(ecran.Item1)), ecran.Item2)
+            menu(f, ecran.Item3, "Créer un sous-composant").PerformClick()
+            Dim c As Form = ouverte(Of Form)()
+            Assert.NotSame(f, c)
+            Dim boites() As String = {"lst_Batiment", "lst_Niveau", "lst_localisation"}
+            For Each nom In boites
+                focus(c, nom)
+            Next
+            Assert.Equal(ecran.Item1 & "|B|" & ecran.Item4, ecran.Item1 & "|" & String.Join("|", textes(c, boites)))
+            saisir(c, "lst_localisation", "Quai")
+            focus(c, "lst_localisation")
+            Assert.Equal("Quai", ctl(Of Control)(c, "lst_localisation").Text)
+        Next
+    End Sub
+
+    ' An operation typed as its bare code, with no "label:" before it, is added under that code; a
+    ' quantity answered with letters leaves the quantity as it was.
+    <Fact>
+    Public Sub Interventions_BareCodeIsAdded_LettersForAQuantityIgnored()
+        For Each ecran In {Tuple.Create("RIA", ria), Tuple.Create("SDH", sdh), Tuple.Create("CS", cs)}
+            Dim f As Form = ouvrir(Of Form)(listeMateriels(dossiers(ecran.Item1)), ecran.Item2)
+            saisir(f, "lst_articles", "OPTEST")
+            cliquer(f, "but_Add")
+            Assert.Equal(ecran.Item1 & " 1", ecran.Item1 & " " & CLng(executer("select count(*) from intervention where id_l_invent=@p0 and art_code='OPTEST'", ecran.Item2)))
+        Next
+        Using New InputBoxes("deux")
+            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl(Of DataGrid)(ouverte(Of frm_MaterielCS)(), "grid_intervention"), {EventArgs.Empty})
+        End Using
+        Assert.Equal(1L, CLng(executer("select quantity from intervention where id_l_invent=@p0 and art_code='OPTEST'", cs)))
+    End Sub
+
+    ' A blank or mistyped commissioning year is saved as 0.
+    <Fact>
+    Public Sub Annee_BlankOrLetters_IsSavedAs0()
+        For Each ecran In {Tuple.Create("RIA", ria, "", "Button2"), Tuple.Create("SDH", sdh, "deux mille", "but_sauver")}
+            Dim f As Form = ouvrir(Of Form)(listeMateriels(dossiers(ecran.Item1)), ecran.Item2)
+            saisir(f, "lst_MiseEnService", ecran.Item3)
+            cliquer(f, ecran.Item4)
+            Assert.True(f.IsDisposed)
+            Assert.Equal(0L, CLng(colonne(ecran.Item2, "mise_en_service")))
+        Next
+    End Sub
+
+    ' Two pieces of equipment created within the same second get unique ids of their own, which
+    ' their components are linked by.
+    <Fact>
+    Public Sub NouveauxMateriels_InTheSameSecond_HaveTheirOwnUniqueIds()
+        Dim a As New clsMateriel With {.codeClient = CLIENT, .codeAdresse = "001", .typeMateriel = "RIA25"}
+        Dim b As New clsMateriel With {.codeClient = CLIENT, .codeAdresse = "001", .typeMateriel = "RIA25"}
+        Assert.True(a.sauverNouveau() AndAlso b.sauverNouveau())
+        Assert.NotEqual(colonne(a.idLInvent, "id_unique"), colonne(b.idLInvent, "id_unique"))
+    End Sub
+
     ' The inlet is stored as its article code and shown as its list entry; a column with none
     ' shows none and keeps none.
     <Fact>

@@ -150,6 +150,28 @@ Public Class WebServiceTests
         Assert.Equal(0L, CLng(executer("select count(*) from dossiertech where codeclient=@p0", LIBRE)))
     End Sub
 
+    ' With the download service out of reach, the dossier is not created, the client is not locked
+    ' and the failure is what head office logs; "+" keeps the client it could not download again.
+    <Fact>
+    Public Sub Ajouter_DownloadFails_NothingIsLockedOrLost()
+        Using New Coupure(New servDownload.Download().Url)
+            Using boxes As New MessageBoxes()
+                ajouter(LIBRE, "EXT")
+                Assert.Equal(1, boxes.Texts.Count)
+            End Using
+            Assert.Equal(0L, CLng(executer("select count(*) from dossiertech where codeclient=@p0", LIBRE)))
+            Assert.Equal("True ", verrou("ISNOTLOCKED", LIBRE, AUTRE_PDA, "*"))
+            Assert.DoesNotContain("SUCCESS", derniereAction())
+            Using boxes As New MessageBoxes(), saisies As New InputBoxes(LIBRE)
+                menu(listeDossiers(0), "Actions", "Ajouter").PerformClick()
+                ctl(Of Button)(ouverte(Of frm_AddDossier)(), "Button3").PerformClick()
+                Assert.Equal(1, boxes.Texts.Count)
+            End Using
+            Assert.Equal(1L, CLng(executer("select count(*) from tiers where pcf_code=@p0", LIBRE)))
+            Assert.Equal(1L, CLng(executer("select count(*) from adresses where adr_code=@p0", LIBRE)))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Supprimer_UnlocksThenDeletes()
         Dim id As Long = dossierLocal(LIBRE, "OPENED")
@@ -199,6 +221,20 @@ Public Class WebServiceTests
         Assert.Equal(0L, CLng(executer("select count(*) from bvlinvent where codeclient=@p0", LIBRE)))
         Assert.Equal(0L, CLng(executer("select count(*) from dossiertech where id_dossier=@p0", id)))
         Assert.Equal("True ", verrou("ISNOTLOCKED", LIBRE, AUTRE_PDA, "EXT"))
+    End Sub
+
+    ' Sent and purged: an unlock that cannot reach head office does not turn that into an error.
+    <Fact>
+    Public Sub EnvoyerSiValide_UnlockFails_StillReportsTheTransfer()
+        Dim id As Long = dossierLocal(LIBRE, "VALIDATED")
+        executer("insert into bvlinvent (codeclient, code_adresse, type, localisation, verifie, est_enfant) values (@p0, '001', 'EXP6', 'Hall', 1, 0)", LIBRE)
+        Using coupure As New Coupure(New servLockCustomer.lockCustomer().Url), boxes As New MessageBoxes()
+            menu(listeDossiers(id), "Actions", "Envoyer si validé").PerformClick()
+            ctl(Of Button)(ouverte(Of frm_SendDossier)(), "but_envoyer").PerformClick()
+            Assert.Equal({"Transfert réussi"}, boxes.Texts)
+        End Using
+        Assert.Equal(0L, CLng(executer("select count(*) from dossiertech where id_dossier=@p0", id)))
+        Assert.EndsWith(vbTab & "SEND-DOSSIER" & vbTab & "SUCCESS", derniereAction())
     End Sub
 
 End Class

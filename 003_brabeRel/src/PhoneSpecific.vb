@@ -85,6 +85,7 @@ Module PhoneSpecific
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Dim appPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         Dim di As DirectoryInfo = New DirectoryInfo(appPath)
-        File.Copy("\braberel.sdf", "\back_braberel" & Format(Now, "yyyyMMddhhmmss") & ".sdf")
+        File.Copy("\braberel.sdf", "\back_braberel" & Format(Now, "yyyyMMddHHmmss") & ".sdf")
+        Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
 End Module

@@ -842,7 +842,7 @@ Public Class clsMateriel
         ' existing idUnique is kept, so a record that is loaded and saved again keeps the id it
         ' had.
         If Trim(idUnique) = "" Then
-            idUnique = Crypte_md5(Now.ToString)
+            idUnique = Crypte_md5(Guid.NewGuid().ToString())
         End If
 
         ' Every update stamps the service date with the current moment, overwriting the loaded
@@ -999,9 +999,8 @@ Public Class clsMateriel
         Dim sqlCmd As SqlCeCommand
         sqlCmd = dbShared.CreateCommand()
         ' A new record always gets a fresh idUnique, replacing any value already on the object.
-        ' The input is Now.ToString, whose default format goes down to whole seconds, so records
-        ' created within the same second pass the same text to Crypte_md5.
-        idUnique = Crypte_md5(Now.ToString)
+        ' The input is a new Guid, so records created within the same second differ too.
+        idUnique = Crypte_md5(Guid.NewGuid().ToString())
 
         datePrestation = Now
 
@@ -1181,6 +1180,7 @@ Public Class clsMateriel
         Dim req As String = "delete from bvlinvent where id_l_invent=" & idLInvent
         sqlCmd.CommandText = req
         sqlCmd.ExecuteNonQuery()
+        Return True
     End Function
 
     ''' <summary>

@@ -24,6 +24,7 @@ Public Class frm_AddDossier
 
     Public Sub afficher(ByRef frmAppelante As frm_Dossiers, ByVal critere As String)
         frmAppelante_ = frmAppelante
+        critere_ = critere
         init_()
         Me.Show()
     End Sub
@@ -198,6 +199,8 @@ Public Class frm_AddDossier
 
                 Catch ex As Exception
                     MsgBox(ex.Message)
+                    ' The dossier is not loaded: the outer handler logs the failure and stops.
+                    Throw
                 Finally
 
                 End Try
@@ -230,6 +233,8 @@ Public Class frm_AddDossier
 
             Cursor.Current = Cursors.Default
             MessageBox.Show(ex.Message)
+            ' Nothing was loaded: the client is not locked, and neither the date nor a success is recorded.
+            Exit Sub
 
         Finally
 
@@ -360,13 +365,6 @@ Public Class frm_AddDossier
                 mdlogaction.sendLogAction(lecodeclient, "", "", "GET-CLIENT", "START")
                 '----------------------------------------------------
 
-                'supprimer client et adresses du pda
-                itCmd.CommandText = "delete from tiers where rtrim(pcf_code)='" & Replace(Trim(lecodeclient), "'", "''") & "'"
-                itCmd.ExecuteNonQuery()
-
-                itCmd.CommandText = "delete from adresses where rtrim(adr_code)='" & Replace(Trim(lecodeclient), "'", "''") & "'"
-                itCmd.ExecuteNonQuery()
-
                 Dim tiersws As New servDownload.Download
 
                 Dim myCrediana As New System.Net.NetworkCredential(login, password)
@@ -406,6 +404,13 @@ Public Class frm_AddDossier
                 Dim strm2 As New System.IO.FileStream(PathChk + "\adresses.txt.gz", IO.FileMode.Create)
                 strm2.Write(data, 0, data.Length)
                 strm2.Close()
+
+                'supprimer client et adresses du pda, une fois les deux fichiers reçus
+                itCmd.CommandText = "delete from tiers where rtrim(pcf_code)='" & Replace(Trim(lecodeclient), "'", "''") & "'"
+                itCmd.ExecuteNonQuery()
+
+                itCmd.CommandText = "delete from adresses where rtrim(adr_code)='" & Replace(Trim(lecodeclient), "'", "''") & "'"
+                itCmd.ExecuteNonQuery()
 
                 lbl_Progress.Text = "Fin téléchargement adresses du tiers"
                 Application.DoEvents()

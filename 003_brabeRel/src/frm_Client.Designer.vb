@@ -166,7 +166,7 @@ Partial Class frm_Client
         '
         'lbl_email
         '
-        Me.lbl_email.Location = New System.Drawing.Point(60, 201)
+        Me.lbl_email.Location = New System.Drawing.Point(60, 217)
         Me.lbl_email.Name = "lbl_email"
         Me.lbl_email.Size = New System.Drawing.Size(177, 20)
         Me.lbl_email.Text = "Label7"

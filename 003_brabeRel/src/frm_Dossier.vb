@@ -209,6 +209,8 @@ Public Class frm_Dossier
 
         lbl_Metier.Text = odossier.codeMetier
 
+        Me.lbl_derniereverif.Text = oadresse.getDerniereVerif(odossier.codeMetier)
+
         ' Gestion de l'affichage des statuts de documents
 
         Select Case Trim(odossier.statutDossier)

@@ -61,10 +61,10 @@ Public Class frm_DossierSynthese
         'chargement remarques
         grid_remarques_charge()
 
-        ' Focus is set before Show, so the reference field is active when the screen appears.
-        fld_docref.Focus()
         Cursor.Current = Cursors.Default
         Me.Show()
+        ' Focus is set once the screen is shown, so the reference field is active.
+        fld_docref.Focus()
     End Sub
 
 
@@ -553,9 +553,9 @@ Public Class frm_DossierSynthese
             If myds.Tables(0).Rows.Count > 0 Then
                 For row = 0 To myds.Tables(0).Rows.Count - 1
                     With myds.Tables(0)
-                        ' Observations made only of spaces count as empty and add no row to the
-                        ' grid.
-                        If Trim(myds.Tables(0).Rows(row).Item("observations")) <> "" Then
+                        ' Null observations and those made only of spaces count as empty and add no
+                        ' row to the grid.
+                        If Trim(myds.Tables(0).Rows(row).Item("observations").ToString) <> "" Then
                             metlu(0) = myds.Tables(0).Rows(row).Item("observations")
                             mytable.Rows.Add(metlu)
                         End If

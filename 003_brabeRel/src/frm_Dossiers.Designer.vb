@@ -9,7 +9,8 @@ Partial Class frm_Dossiers
             components.Dispose()
         End If
         MyBase.Dispose(disposing)
-        Me.Close()
+        ' A form already disposed is not closed again: Close would dispose it once more.
+        If Not Me.IsDisposed Then Me.Close()
     End Sub
 
     'Required by the Windows Form Designer

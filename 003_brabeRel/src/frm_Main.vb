@@ -343,6 +343,8 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ' Each table is read into a data set of its own.
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "ART : Chargement xml"
@@ -375,6 +377,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "NIV : Chargement xml"
@@ -407,6 +410,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "MRQ : Chargement xml"
@@ -441,6 +445,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "TYP : Chargement xml"
@@ -473,6 +478,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "RAI : Chargement xml"
@@ -505,6 +511,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "ANN : Chargement xml"
@@ -536,6 +543,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "MET : Chargement xml"
@@ -567,6 +575,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "LIB : Chargement xml"
@@ -599,6 +608,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "LIBOBS : Chargement xml"
@@ -631,6 +641,7 @@ Public Class frm_Main
                 cmd2 = dbShared.CreateCommand
                 cmd2.CommandText = sql
 
+                ds = New DataSet
                 da = New SqlServerCe.SqlCeDataAdapter(cmd2)
                 da.Fill(ds)
                 lbl_progress.Text = "SFAM : Chargement xml"
@@ -684,7 +695,7 @@ Public Class frm_Main
         Dim MyFrm As New frm_Dossiers
         Cursor.Current = Cursors.WaitCursor
         On Error Resume Next
-        frm_Dossiers.afficherDossiers("", Me)
+        MyFrm.afficherDossiers("", Me)
         Cursor.Current = Cursors.Default
     End Sub
 
@@ -723,7 +734,11 @@ Public Class frm_Main
             value = Serv.LoadDocument("C:\belvozo\Upload\" & getIMEI() & "\belvozo-" & Format(Now, "dd-MM-yyyy-hh-mm") & ".sdf", content, getIMEI())
 
             Cursor.Current = Cursors.Default
-            MsgBox("Sauvegarde envoyée")
+            If value Then
+                MsgBox("Sauvegarde envoyée")
+            Else
+                MsgBox("Erreur lors de l'envoi de la sauvegarde")
+            End If
             System.IO.File.Delete("\braberel_bak.sdf")
         Catch ex As Exception
             MessageBox.Show("Erreur lors de l'envoi de la sauvegarde (" & ex.Message & ")")

@@ -122,7 +122,8 @@ Public Class frm_MaterielCS
                 End If
                 init_()
                 fld_observations.Text = ""
-                lst_localisation.Text = "Escalier"
+                ' As for the level, a component keeps the location inherited from its riser.
+                If Not estEnfant Then lst_localisation.Text = "Escalier"
                 ' A new record starts with every CS check set to True.
                 lemateriel.CSPasTraversant = True
                 lemateriel.CSRobinetPurgeAir = True
@@ -372,8 +373,9 @@ Public Class frm_MaterielCS
         If Trim(lst_articles.Text) <> "" Then
             splitintervention = Split(lst_articles.Text, ":")
             linterv.idMateriel = lemateriel.idLInvent
-            ' lst_articles shows "libellé:code", so element 1 is the article code.
-            linterv.codeArticle = splitintervention(1)
+            ' lst_articles shows "libellé:code", so the last element is the article code; a typed
+            ' text with no colon is taken as the code itself.
+            linterv.codeArticle = splitintervention(UBound(splitintervention))
             linterv.quantite = 1
             linterv.sauverNouveau()
             grid_intervention_charge()
@@ -481,9 +483,9 @@ Public Class frm_MaterielCS
             ' the same row in the copy.
             If linterv.charger(mydatatable.Rows(grid_intervention.CurrentRowIndex).Item(0)) Then
                 newQUantite = InputBox("Quantité", "Modification de la quantité", linterv.quantite.ToString())
-                ' An empty answer, which is also what Cancel returns, leaves the quantity
-                ' unchanged.
-                If Trim(newQUantite) <> "" Then
+                ' An empty answer, which is also what Cancel returns, or one that is not a number
+                ' leaves the quantity unchanged.
+                If IsNumeric(newQUantite) Then
                     linterv.quantite = newQUantite
                     linterv.sauver()
                     grid_intervention_charge()
@@ -554,14 +556,15 @@ Public Class frm_MaterielCS
 
     ''' <summary>
     ''' Each focus reloads the list from records of the current client and address, then puts back
-    ''' the value held on lemateriel. With On Error Resume Next, a failed query leaves the list
+    ''' the text the box held. With On Error Resume Next, a failed query leaves the list
     ''' empty with no message.
     ''' </summary>
     Private Sub lst_Batiment_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_Batiment.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Batiment.Text
         lst_Batiment.Items.Clear()
         SQLCE.populateComboBox(lst_Batiment, "select distinct rtrim(batiment) as laffichage, 0 as lavaleur,batiment from bvlinvent where codeclient='" & Replace(Trim(lemateriel.codeClient), "'", "''") & "' and code_adresse='" & Replace(Trim(lemateriel.codeAdresse), "'", "''") & "' order by batiment")
-        lst_Batiment.Text = lemateriel.batiment
+        lst_Batiment.Text = texte
         lst_Batiment.DropDownStyle = ComboBoxStyle.DropDown
 
     End Sub
@@ -575,9 +578,10 @@ Public Class frm_MaterielCS
     ''' </summary>
     Private Sub lst_Niveau_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_Niveau.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Niveau.Text
         lst_Niveau.Items.Clear()
         SQLCE.populateComboBox(lst_Niveau, "select rtrim(leniveau) as laffichage, id_niveau as lavaleur from lst_niveau order by id_niveau")
-        lst_Niveau.Text = lemateriel.niveau
+        lst_Niveau.Text = texte
         lst_Niveau.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -587,12 +591,13 @@ Public Class frm_MaterielCS
 
     Private Sub lst_localisation_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_localisation.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_localisation.Text
         lst_localisation.Items.Clear()
         ' Two queries feed the same list: locations already used at this address, then the LOC
         ' entries of lst_libelle.
         SQLCE.populateComboBoxManual(lst_localisation, "select distinct rtrim(localisation) as laffichage, 0 as lavaleur,localisation from bvlinvent where codeclient='" & Replace(Trim(lemateriel.codeClient), "'", "''") & "' and code_adresse='" & Replace(Trim(lemateriel.codeAdresse), "'", "''") & "' order by localisation")
         SQLCE.populateComboBoxManual(lst_localisation, "select rtrim(libelle) as laffichage, 0 as lavaleur from lst_libelle where rtrim(code_liste)='LOC' order by libelle")
-        lst_localisation.Text = lemateriel.localisation
+        lst_localisation.Text = texte
         lst_localisation.DropDownStyle = ComboBoxStyle.DropDown
 
     End Sub

@@ -274,9 +274,8 @@ Public Class frm_MaterielEALVO
                 .niveau = Me.lst_Niveau.Text
                 .localisation = Me.lst_localisation.Text
                 .marque = Me.lst_marque.Text
-                ' CLng raises an exception for a blank or non-numeric year. Nothing in sauver
-                ' catches it.
-                .miseEnService = CLng(Me.lst_MiseEnService.Text)
+                ' A blank or non-numeric year is stored as 0, as the CS counts are.
+                .miseEnService = If(IsNumeric(Me.lst_MiseEnService.Text), CLng(Me.lst_MiseEnService.Text), 0)
                 .typeMateriel = strResultat
                 .observations = Me.fld_observations.Text
                 .verificationFaite = Me.chk_verif.Checked
@@ -332,10 +331,10 @@ Public Class frm_MaterielEALVO
 
         If Trim(lst_articles.Text) <> "" Then
             ' Articles read "art_lib:art_code", so the code is the second part. For example,
-            ' "Recharge:RC01" gives "RC01". Text without ':' has no second part.
+            ' "Recharge:RC01" gives "RC01". Text without ':' is taken as the code itself.
             resultat = Split(lst_articles.Text, ":")
             lintervention.idMateriel = lemateriel.idLInvent
-            lintervention.codeArticle = resultat(1)
+            lintervention.codeArticle = resultat(UBound(resultat))
             ' Each add records quantity 1; the grid double-click changes it.
             lintervention.quantite = 1
             lintervention.sauverNouveau()
@@ -447,7 +446,7 @@ Public Class frm_MaterielEALVO
             If lintervention.charger(table.Rows(grid_intervention.CurrentRowIndex).Item(0)) Then
                 Dim aux As String
                 aux = InputBox("Quantité", "Modification de la quantité", lintervention.quantite.ToString)
-                If Not Trim(aux) = "" Then
+                If IsNumeric(aux) Then
                     lintervention.quantite = aux
                     lintervention.sauver()
                     grid_intervention_charge()
@@ -518,13 +517,14 @@ Public Class frm_MaterielEALVO
 
     ''' <summary>
     ''' The building list is reloaded on every focus from buildings already used at this client
-    ''' address. The text is then reset to the value held in lemateriel.
+    ''' address. The text the box held is then put back.
     ''' </summary>
     Private Sub lst_Batiment_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_Batiment.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Batiment.Text
         lst_Batiment.Items.Clear()
         SQLCE.populateComboBox(Me.lst_Batiment, "select distinct rtrim(batiment) as laffichage, 0 as lavaleur,batiment from bvlinvent where codeclient='" & sqlTexte(Trim(lemateriel.codeClient)) & "' and code_adresse='" & sqlTexte(Trim(lemateriel.codeAdresse)) & "' order by batiment")
-        lst_Batiment.Text = lemateriel.batiment
+        lst_Batiment.Text = texte
         lst_Batiment.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -532,9 +532,10 @@ Public Class frm_MaterielEALVO
     End Sub
     Private Sub lst_Niveau_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_Niveau.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Niveau.Text
         lst_Niveau.Items.Clear()
         SQLCE.populateComboBox(Me.lst_Niveau, "select rtrim(leniveau) as laffichage, id_niveau as lavaleur from lst_niveau order by id_niveau")
-        lst_Niveau.Text = lemateriel.niveau
+        lst_Niveau.Text = texte
         lst_Niveau.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -543,11 +544,12 @@ Public Class frm_MaterielEALVO
 
     Private Sub lst_localisation_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_localisation.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_localisation.Text
         lst_localisation.Items.Clear()
 
         SQLCE.populateComboBoxManual(Me.lst_localisation, "select distinct rtrim(localisation) as laffichage, 0 as lavaleur,localisation from bvlinvent where codeclient='" & sqlTexte(Trim(lemateriel.codeClient)) & "' and code_adresse='" & sqlTexte(Trim(lemateriel.codeAdresse)) & "' order by localisation")
         SQLCE.populateComboBoxManual(Me.lst_localisation, "select rtrim(libelle) as laffichage, 0 as lavaleur from lst_libelle where rtrim(code_liste)='LOC' order by libelle")
-        lst_localisation.Text = lemateriel.localisation
+        lst_localisation.Text = texte
         lst_localisation.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 

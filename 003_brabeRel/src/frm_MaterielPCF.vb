@@ -337,11 +337,12 @@ Public Class frm_MaterielPCF
 
     Private Sub lst_Batiment_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lst_Batiment.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Batiment.Text
         lst_Batiment.Items.Clear()
         ' Rebuilt on every focus from the buildings already recorded at this client address. The
-        ' text then goes back to the value stored on the record, not to what was typed.
+        ' text shown or typed is kept.
         populateComboBox(lst_Batiment, "select distinct rtrim(batiment) as laffichage, 0 as lavaleur,batiment from bvlinvent where codeclient='" + Replace(Trim(lemateriel.codeClient), "'", "''") + "' and code_adresse='" + Replace(Trim(lemateriel.codeAdresse), "'", "''") + "' order by batiment")
-        lst_Batiment.Text = lemateriel.batiment
+        lst_Batiment.Text = texte
         lst_Batiment.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -350,10 +351,11 @@ Public Class frm_MaterielPCF
 
     Private Sub lst_Niveau_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lst_Niveau.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Niveau.Text
         lst_Niveau.Items.Clear()
         ' Sorted by id_niveau here, not by name.
         populateComboBox(lst_Niveau, "select rtrim(leniveau) as laffichage, id_niveau as lavaleur from lst_niveau order by id_niveau")
-        lst_Niveau.Text = lemateriel.niveau
+        lst_Niveau.Text = texte
         lst_Niveau.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -362,12 +364,13 @@ Public Class frm_MaterielPCF
 
     Private Sub lst_localisation_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lst_localisation.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_localisation.Text
         ' Cleared once, then loaded from the locations used at this address and from the standard
         ' 'LOC' labels.
         lst_localisation.Items.Clear()
         populateComboBoxManual(lst_localisation, "select distinct rtrim(localisation) as laffichage, 0 as lavaleur,localisation from bvlinvent where codeclient='" + Replace(Trim(lemateriel.codeClient), "'", "''") + "' and code_adresse='" + Replace(Trim(lemateriel.codeAdresse), "'", "''") + "' order by localisation")
         populateComboBoxManual(lst_localisation, "select rtrim(libelle) as laffichage, 0 as lavaleur from lst_libelle where rtrim(code_liste)='LOC' order by libelle")
-        lst_localisation.Text = lemateriel.localisation
+        lst_localisation.Text = texte
         lst_localisation.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 

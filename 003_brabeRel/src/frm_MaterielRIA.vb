@@ -147,9 +147,9 @@ Partial Public Class frm_MaterielRIA
             estEnchainement = False
             Me.Show()
             fld_CBar.Focus()
-            ' formLoading is cleared before recomputing RIA visibility from the type text.
+            ' formLoading is cleared before recomputing RIA visibility from the type code (before ":").
             formLoading = False
-            actualiseAffichageRIA(estRIA(lst_Type.Text))
+            actualiseAffichageRIA(estRIA(Split(lst_Type.Text, ":")(0)))
 
         Catch ex As SqlCeException
             MessageBox.Show(ex.Message)
@@ -381,9 +381,8 @@ Partial Public Class frm_MaterielRIA
                 .niveau = lst_Niveau.Text
                 .localisation = lst_localisation.Text
                 .marque = lst_marque.Text
-                ' CLng throws on an empty or non-numeric year. There is no handler inside sauver,
-                ' so the exception reaches the calling click handler.
-                .miseEnService = CLng(lst_MiseEnService.Text)
+                ' An empty or non-numeric year is stored as 0.
+                .miseEnService = If(IsNumeric(lst_MiseEnService.Text), CLng(lst_MiseEnService.Text), 0)
                 .typeMateriel = farCode
                 .observations = fld_observations.Text
                 .verificationFaite = chk_verif.Checked
@@ -439,7 +438,7 @@ Partial Public Class frm_MaterielRIA
 
     ''' <summary>
     ''' An operation needs the equipment id, so a new record is first saved silently to obtain
-    ''' idLInvent. The operation text is "label:code", and index 1 is the article code, e.g.
+    ''' idLInvent. The operation text is "label:code", and its last part is the article code, e.g.
     ''' "Libellé:XYZ" gives "XYZ". Quantity starts at 1 and is changed by double-clicking the grid.
     ''' </summary>
     Private Sub but_Add_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles but_Add.Click
@@ -457,7 +456,7 @@ Partial Public Class frm_MaterielRIA
 
             libelle = Split(lst_articles.Text, ":")
             lintervention.idMateriel = lemateriel.idLInvent
-            lintervention.codeArticle = libelle(1)
+            lintervention.codeArticle = libelle(UBound(libelle))
             lintervention.quantite = 1
             lintervention.sauverNouveau()
             grid_intervention_charge()
@@ -580,7 +579,7 @@ Partial Public Class frm_MaterielRIA
 
             If lintervention.charger(table.Rows(grid_intervention.CurrentRowIndex).Item(0)) = True Then
                 Dim qte As String = InputBox("Quantité", "Modification de la quantité", lintervention.quantite.ToString)
-                If Not Trim(qte) = "" Then
+                If IsNumeric(qte) Then
                     lintervention.quantite = qte
                     lintervention.sauver()
                     grid_intervention_charge()
@@ -659,14 +658,14 @@ Partial Public Class frm_MaterielRIA
 
     ''' <summary>
     ''' Each time the field gets focus, the list is cleared and reloaded with this client address's
-    ''' buildings. The text is then set back to the value held by lemateriel. Errors are skipped
-    ''' silently.
+    ''' buildings. The text the box held is then put back. Errors are skipped silently.
     ''' </summary>
     Private Sub lst_Batiment_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_Batiment.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Batiment.Text
         lst_Batiment.Items.Clear()
         SQLCE.populateComboBox(lst_Batiment, "select distinct rtrim(batiment) as laffichage, 0 as lavaleur,batiment from bvlinvent where codeclient='" & sqlTexte(Trim(lemateriel.codeClient)) & "' and code_adresse='" & sqlTexte(Trim(lemateriel.codeAdresse)) & "' order by batiment")
-        lst_Batiment.Text = lemateriel.batiment
+        lst_Batiment.Text = texte
         lst_Batiment.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -675,10 +674,11 @@ Partial Public Class frm_MaterielRIA
     End Sub
     Private Sub lst_Niveau_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lst_Niveau.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Niveau.Text
         lst_Niveau.Items.Clear()
         ' Floors are ordered by id_niveau, not by name.
         SQLCE.populateComboBox(lst_Niveau, "select rtrim(leniveau) as laffichage, id_niveau as lavaleur from lst_niveau order by id_niveau")
-        lst_Niveau.Text = lemateriel.niveau
+        lst_Niveau.Text = texte
         lst_Niveau.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -688,12 +688,13 @@ Partial Public Class frm_MaterielRIA
 
     Private Sub lst_localisation_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lst_localisation.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_localisation.Text
         lst_localisation.Items.Clear()
         ' Both queries fill the same list: first the client address's locations, then the generic
         ' LOC labels.
         SQLCE.populateComboBoxManual(lst_localisation, "select distinct rtrim(localisation) as laffichage, 0 as lavaleur,localisation from bvlinvent where codeclient='" & sqlTexte(Trim(lemateriel.codeClient)) & "' and code_adresse='" & sqlTexte(Trim(lemateriel.codeAdresse)) & "' order by localisation")
         SQLCE.populateComboBoxManual(lst_localisation, "select rtrim(libelle) as laffichage, 0 as lavaleur from lst_libelle where rtrim(code_liste)='LOC' order by libelle")
-        lst_localisation.Text = lemateriel.localisation
+        lst_localisation.Text = texte
         lst_localisation.DropDownStyle = ComboBoxStyle.DropDown
 
     End Sub

@@ -343,9 +343,8 @@ Public Class frm_MaterielSDH
                 .controleSignalisationDefautSecteur = lst_ControleSecteur.Text
                 .controleSignalisationDefautAlarme = lst_ControleAlarme.Text
 
-                ' CLng raises an exception for an empty or non-numeric year. Nothing here catches
-                ' it, so it reaches the click handler before anything is written.
-                .miseEnService = CLng(lst_MiseEnService.Text)
+                ' An empty or non-numeric year is stored as 0.
+                .miseEnService = If(IsNumeric(lst_MiseEnService.Text), CLng(lst_MiseEnService.Text), 0)
 
                 .typeMateriel = codeTypeSDH
 
@@ -422,9 +421,9 @@ Public Class frm_MaterielSDH
         If Not Trim(lst_articles.Text) = "" Then
             articleAdded = Split(lst_articles.Text, ":")
             elmtofintervention.idMateriel = lemateriel.idLInvent
-            ' Article entries read "label:code", so the code is the second part: "Filter:F100"
-            ' gives "F100". A label holding a colon would shift the parts.
-            elmtofintervention.codeArticle = articleAdded(1)
+            ' Article entries read "label:code", so the code is the last part: "Filter:F100"
+            ' gives "F100", and a typed text with no colon is taken as the code itself.
+            elmtofintervention.codeArticle = articleAdded(UBound(articleAdded))
             ' Every added article starts at quantity 1. A double-click on its grid row changes it.
             elmtofintervention.quantite = 1
             elmtofintervention.sauverNouveau()
@@ -566,8 +565,8 @@ Public Class frm_MaterielSDH
         Dim elmtofintervention As New clsIntervention
         If (Not (grid_intervention.CurrentRowIndex = -1) AndAlso table.Rows.Count > 0 AndAlso elmtofintervention.charger(table.Rows(Me.grid_intervention.CurrentRowIndex)(0))) Then
             val = InputBox("Quantité", "Modification de la quantité", elmtofintervention.quantite.ToString)
-            ' An empty or cancelled answer leaves the quantity unchanged.
-            If Not Trim(val) = "" Then
+            ' An empty, cancelled or non-numeric answer leaves the quantity unchanged.
+            If IsNumeric(val) Then
                 elmtofintervention.quantite = val
                 elmtofintervention.sauver()
                 grid_intervention_charge()
@@ -640,14 +639,15 @@ Public Class frm_MaterielSDH
 
     Private Sub lst_Batiment_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_Batiment.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Batiment.Text
         lst_Batiment.Items.Clear()
 
 
         SQLCE.populateComboBox(lst_Batiment, "select distinct rtrim(batiment) as laffichage, 0 as lavaleur,batiment from bvlinvent where codeclient='" & Replace(Trim(lemateriel.codeClient), "'", "''") & "' and code_adresse='" & Replace(Trim(lemateriel.codeAdresse), "'", "''") & "' order by batiment")
 
-        ' Text is reset from lemateriel, so anything typed and not yet saved is replaced when the
+        ' The text shown or typed is put back, so nothing typed and not yet saved is lost when the
         ' box regains focus. The other GotFocus handlers below do the same.
-        lst_Batiment.Text = lemateriel.batiment
+        lst_Batiment.Text = texte
         lst_Batiment.DropDownStyle = ComboBoxStyle.DropDown
 
 
@@ -659,11 +659,12 @@ Public Class frm_MaterielSDH
 
     Private Sub lst_Niveau_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_Niveau.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_Niveau.Text
         lst_Niveau.Items.Clear()
 
         SQLCE.populateComboBox(lst_Niveau, "select rtrim(leniveau) as laffichage, id_niveau as lavaleur from lst_niveau order by id_niveau")
 
-        lst_Niveau.Text = lemateriel.niveau
+        lst_Niveau.Text = texte
         lst_Niveau.DropDownStyle = ComboBoxStyle.DropDown
     End Sub
 
@@ -673,13 +674,14 @@ Public Class frm_MaterielSDH
 
     Private Sub lst_localisation_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_localisation.GotFocus
         On Error Resume Next
+        Dim texte As String = lst_localisation.Text
         lst_localisation.Items.Clear()
         ' Two queries fill the box after one Clear: first the localisations already used at this
         ' address, then the LOC entries.
         SQLCE.populateComboBoxManual(lst_localisation, "select distinct rtrim(localisation) as laffichage, 0 as lavaleur,localisation from bvlinvent where codeclient='" & Replace(Trim(lemateriel.codeClient), "'", "''") & "' and code_adresse='" & Replace(Trim(lemateriel.codeAdresse), "'", "''") & "' order by localisation")
         SQLCE.populateComboBoxManual(lst_localisation, "select rtrim(libelle) as laffichage, 0 as lavaleur from lst_libelle where rtrim(code_liste)='LOC' order by libelle")
 
-        lst_localisation.Text = lemateriel.localisation
+        lst_localisation.Text = texte
         lst_localisation.DropDownStyle = ComboBoxStyle.DropDown
 
     End Sub

@@ -766,8 +766,8 @@ Public Class frm_Materiels
         dv = grid_Materiels.DataSource
         dt = dv.ToTable
         ' The search runs forward from the current row, not from the top. The text id in column 0
-        ' is converted to Long for the comparison.
-        While Not (CLng(dt.Rows(grid_Materiels.CurrentRowIndex).Item(0)) = vidMateriel Or grid_Materiels.CurrentRowIndex > dt.Rows.Count)
+        ' is converted to Long for the comparison. It stops on the last row when the id is not found.
+        While grid_Materiels.CurrentRowIndex < dt.Rows.Count - 1 AndAlso CLng(dt.Rows(grid_Materiels.CurrentRowIndex).Item(0)) <> vidMateriel
             grid_Materiels.CurrentRowIndex = grid_Materiels.CurrentRowIndex + 1
         End While
     End Sub

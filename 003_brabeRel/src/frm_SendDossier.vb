@@ -331,6 +331,8 @@ Public Class frm_SendDossier
           myLockCache.Add(New Uri(wsLOCK.Url), "Basic", LockCred)
           wsLOCK.Credentials = myLockCache
           wsLOCK.doLockCustomer("UNLOCK", Trim$(ledossier.codeClient), Trim$(ledossier.codeAdresse), PhoneSpecific.getIMEI, err_locked, ledossier.codeMetier)
+        Catch exLock As Exception
+          ' The dossier is sent and purged already: a failed unlock does not undo that.
         Finally
         End Try
         ' end unlock client

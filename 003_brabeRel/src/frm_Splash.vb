@@ -62,9 +62,9 @@ Public Class frm_Splash
         Dim leFichier As String
 
         repapp = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
-        leFichier = repapp & "rapport.csv"
+        leFichier = repapp & "\rapport.csv"
         File.Delete(leFichier)
-        leFichier = repapp & "rapport.html"
+        leFichier = repapp & "\rapport.html"
 
         File.Delete(leFichier)
 

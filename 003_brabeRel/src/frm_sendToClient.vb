@@ -165,8 +165,9 @@ Public Class frm_SendToClient
             fichierCSV.Close()
 
             Smtp1.Server = "mail.sender.example"
-            Smtp1.UserName = "ticket@sender.example"
-            Smtp1.Password = "<SMTP_PASSWORD>"
+            ' The mail account is read from the settings (app.config), not written in the code.
+            Smtp1.UserName = System.Configuration.ConfigurationManager.AppSettings("smtpUserName")
+            Smtp1.Password = System.Configuration.ConfigurationManager.AppSettings("smtpPassword")
             Smtp1.To = fld_email.Text()
             Smtp1.From = "agence@sender.example"
             Smtp1.Subject = "Exemple Services - Envoi de votre rapport de visite"
@@ -405,8 +406,9 @@ Public Class frm_SendToClient
             fichierHTML.Close()
 
             Smtp1.Server = "mail.sender.example"
-            Smtp1.UserName = "ticket@sender.example"
-            Smtp1.Password = "<SMTP_PASSWORD>"
+            ' The mail account is read from the settings (app.config), not written in the code.
+            Smtp1.UserName = System.Configuration.ConfigurationManager.AppSettings("smtpUserName")
+            Smtp1.Password = System.Configuration.ConfigurationManager.AppSettings("smtpPassword")
             Smtp1.To = fld_email.Text()
             Smtp1.From = "agence@sender.example"
             Smtp1.Subject = "Exemple Services - Envoi de votre rapport de visite"
