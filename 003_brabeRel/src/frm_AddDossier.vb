@@ -233,7 +233,8 @@ Public Class frm_AddDossier
 
             Cursor.Current = Cursors.Default
             MessageBox.Show(ex.Message)
-            ' Nothing was loaded: the client is not locked, and neither the date nor a success is recorded.
+            ' Nothing was loaded: the client is not locked, and neither the date nor a success is
+            ' recorded.
             Exit Sub
 
         Finally

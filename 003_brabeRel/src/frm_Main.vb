@@ -731,7 +731,7 @@ Public Class frm_Main
             End If
 
             Dim value As Boolean
-            value = Serv.LoadDocument("C:\belvozo\Upload\" & getIMEI() & "\belvozo-" & Format(Now, "dd-MM-yyyy-hh-mm") & ".sdf", content, getIMEI())
+            value = Serv.LoadDocument("C:\belvozo\Upload\" & getIMEI() & "\belvozo-" & Format(Now, "dd-MM-yyyy-HH-mm") & ".sdf", content, getIMEI())
 
             Cursor.Current = Cursors.Default
             If value Then

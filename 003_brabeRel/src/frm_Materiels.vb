@@ -374,6 +374,7 @@ Public Class frm_Materiels
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         Finally
+            Cursor.Current = Cursors.Default
         End Try
 
 
