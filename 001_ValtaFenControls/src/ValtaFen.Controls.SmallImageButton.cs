@@ -102,12 +102,14 @@ namespace ValtaFen.Controls
                 {
                     // The top-left pixel's colour is used as both ends of the key range, so only
                     // that exact colour is drawn transparent.
-                    ImgAtt.SetColorKey(BackgroundImageColor(pushedimage), BackgroundImageColor(pushedimage));   
+                    Color key = BackgroundImageColor(pushedimage);
+                    ImgAtt.SetColorKey(key, key);
                     g.DrawImage(pushedimage,rectImage,0,0,pushedimage.Width,pushedimage.Height, GraphicsUnit.Pixel, ImgAtt);       
                 }
                 else
                 {
-                    ImgAtt.SetColorKey(BackgroundImageColor(image), BackgroundImageColor(image));
+                    Color key = BackgroundImageColor(image);
+                    ImgAtt.SetColorKey(key, key);
                     g.DrawImage(image,rectImage,0,0,image.Width,image.Height, GraphicsUnit.Pixel, ImgAtt);   
                 } 
                 ImgAtt.Dispose();

@@ -238,7 +238,7 @@ Public Class MaterielsListTests
         End Using
         Dim boites() As String = {"lst_Batiment", "lst_Niveau", "lst_localisation"}
         For Each nom In boites
-            GetType(Control).GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl(Of Control)(f.fenNewComposant, nom), {EventArgs.Empty})
+            focus(f.fenNewComposant, nom)
         Next
         Assert.Equal({"A", "1er étage", "Hall"}, textes(f.fenNewComposant, boites))
         ctl(Of ComboBox)(f, "lst_MiseEnService").Text = ""

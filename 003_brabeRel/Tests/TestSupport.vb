@@ -175,6 +175,11 @@ Public Module TestSupport
         ctl(Of Control)(f, nom).Text = texte
     End Sub
 
+    ' The box gets the focus, as a tap on it gives.
+    Public Sub focus(ByVal f As Form, ByVal nom As String)
+        GetType(Control).GetMethod("OnGotFocus", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ctl(Of Control)(f, nom), {EventArgs.Empty})
+    End Sub
+
     Public Sub cliquer(ByVal f As Form, ByVal nom As String)
         ctl(Of Button)(f, nom).PerformClick()
         Application.DoEvents()

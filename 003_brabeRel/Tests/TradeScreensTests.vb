@@ -39,11 +39,6 @@ Public Class TradeScreensTests
         ctl(Of CheckBox)(f, nom).Checked = True
     End Sub
 
-    ' The box gets the focus, as a tap on it gives.
-    Private Shared Sub focus(ByVal f As Form, ByVal nom As String)
-        GetType(Control).GetMethod("OnGotFocus", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl(Of Control)(f, nom), {EventArgs.Empty})
-    End Sub
-
     ' The answers a RIA needs before it can be saved.
     Private Shared Sub remplirRIA(ByVal f As Form)
         saisir(f, "lst_Type", "RIA25:RIA DN 25")
