@@ -62,46 +62,24 @@ namespace ValtaFen.Controls
 
 
         #region GetRowHeight
-        private MeasureRowHeightHandler k = null;
         /// <summary>
         /// Liste braucht Höhe zu einer bestimmten Zeile
         /// </summary>
-        public event MeasureRowHeightHandler MeasureRowHeight
-        {
-            // Synchronized accessors lock the instance while handlers are combined or removed.
-            [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
-            add { k += value; }
-            [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
-            remove { k -= value; }
-        }
+        public event MeasureRowHeightHandler MeasureRowHeight;
         #endregion
 
         #region Rows
-        private DataChangedHandler l = null;
         /// <summary>
         /// Liste braucht Zeilenanzahl
         /// </summary>
-        public event DataChangedHandler DataChanged
-        {
-            [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
-            add { l += value; }
-            [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
-            remove { l -= value; }
-        }
+        public event DataChangedHandler DataChanged;
         #endregion
 
         #region Height
-        private DataHeightChangedHandler m = null;
         /// <summary>
         /// Liste braucht nächsten Y Wert und nächste Höhe
         /// </summary>
-        public event DataHeightChangedHandler HeightChanged
-        {
-            [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
-            add { m += value; }
-            [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.Synchronized)]
-            remove { m -= value; }
-        }
+        public event DataHeightChangedHandler HeightChanged;
         #endregion
 
         public AxDataSource(ColumnCollection columns, int cellheight)
@@ -275,13 +253,11 @@ namespace ValtaFen.Controls
         /// </summary>
         public object GetData(int RowIndex, string ColumnName)
         {
-            object Data;
             if ((data is DataSet) && (datamember != ""))
             {
                 try
                 {
-                    Data = (data as DataSet).Tables[datamember].Rows[RowIndex][ColumnName];
-                    return Data;
+                    return (data as DataSet).Tables[datamember].Rows[RowIndex][ColumnName];
                 }
                 catch (Exception)
                 {
@@ -341,7 +317,7 @@ namespace ValtaFen.Controls
             }
 
             // Tells the control that the row count may have changed.
-            if (l != null) l();
+            if (DataChanged != null) DataChanged();
         }
 
         public string DataMember
@@ -670,7 +646,7 @@ namespace ValtaFen.Controls
                 layouted_fast_flag = false;
             }
 
-            if (m != null) m();
+            if (HeightChanged != null) HeightChanged();
         }
 
         /// <summary>
@@ -763,7 +739,7 @@ namespace ValtaFen.Controls
                 R.GroupIndex = -1;
 
                 int height = 0;
-                if (k != null) k(c, out height);
+                if (MeasureRowHeight != null) MeasureRowHeight(c, out height);
                 R.Height = height;
                 R.YPosition = 0;
 
@@ -868,7 +844,7 @@ namespace ValtaFen.Controls
                 {
                     O.StringValue = Value;
                     RefreshAll();
-                    if (l != null) l();
+                    if (DataChanged != null) DataChanged();
                     return;
                 }
 
@@ -1090,18 +1066,14 @@ namespace ValtaFen.Controls
         public int Compare(AxRow a1, AxRow a2)
         {
 
-            bool Found = false;
             int i = 0;
             if (groupedcolumns != null)
             {
                 for (i = 0; i < groupedcolumns.Count; i++)
                 {
                     Column c = groupedcolumns[i];
-                    object v1 = null;
-                    object v2 = null;
-
-                    v1 = DS.GetData(a1.DataSourceIndex, c.DataField);
-                    v2 = DS.GetData(a2.DataSourceIndex, c.DataField);
+                    object v1 = DS.GetData(a1.DataSourceIndex, c.DataField);
+                    object v2 = DS.GetData(a2.DataSourceIndex, c.DataField);
 
                     if (c.ColumnType == ColumnType.Text || c.ColumnType == ColumnType.List || c.ColumnType == ColumnType.Lookup)
                     {
@@ -1146,16 +1118,13 @@ namespace ValtaFen.Controls
             }
 
             i = 0;
-            while ((!Found) && i < sortedcolumns.Count)
+            while (i < sortedcolumns.Count)
             {
                 Column c = columns.ColumnByName(sortedcolumns[i].Name);
                 if (c != null)
                 {
-                    object v1 = null;
-                    object v2 = null;
-
-                    v1 = DS.GetData(a1.DataSourceIndex, c.DataField);
-                    v2 = DS.GetData(a2.DataSourceIndex, c.DataField);
+                    object v1 = DS.GetData(a1.DataSourceIndex, c.DataField);
+                    object v2 = DS.GetData(a2.DataSourceIndex, c.DataField);
 
                     if (c.ColumnType == ColumnType.Text || c.ColumnType == ColumnType.List || c.ColumnType == ColumnType.Lookup)
                     {

@@ -63,7 +63,7 @@ namespace ValtaFen.Controls
 		/// <summary>
 		/// The cast only succeeds when the passed array is really a Row[]; other array types throw.
 		/// </summary>
-		public void CopyTo(Array array, int arrayIndex) { RowList.CopyTo((Row[])(object)array, arrayIndex); }
+		public void CopyTo(Array array, int arrayIndex) { RowList.CopyTo((Row[])array, arrayIndex); }
 
 		public int Count { get { return RowList.Count; } }
 
@@ -71,6 +71,6 @@ namespace ValtaFen.Controls
 
 		public object SyncRoot { get { return null; } }
 
-		public System.Collections.IEnumerator GetEnumerator() { return (System.Collections.IEnumerator)RowList.GetEnumerator(); }
+		public System.Collections.IEnumerator GetEnumerator() { return RowList.GetEnumerator(); }
 	}
 }
