@@ -8,14 +8,14 @@ Public Class clsServLogAction
         On Error Resume Next
 
 
-        Dim servEntretien As New brabeRel.servLogAction.logAction
+        Dim logActionws As New brabeRel.servLogAction.logAction
         Dim myCredential As New Net.NetworkCredential(SQLCE.login, SQLCE.password)
         Dim myCache As New Net.CredentialCache
         ' Basic credentials reuse the database login and are registered only for the service URL.
-        myCache.Add(New Uri(servEntretien.Url), "Basic", myCredential)
-        servEntretien.Credentials = myCache
+        myCache.Add(New Uri(logActionws.Url), "Basic", myCredential)
+        logActionws.Credentials = myCache
 
-        servEntretien.doLogAction(codeClient, codeAdresse, PhoneSpecific.getIMEI, codeMetier, action, subAction)
+        logActionws.doLogAction(codeClient, codeAdresse, PhoneSpecific.getIMEI, codeMetier, action, subAction)
 
     End Sub
 End Class

@@ -59,10 +59,10 @@ Public Class frm_AddDossier
 
             Dim isBlockedws As New servIsBlocked.isBlocked
 
-            Dim myCrediana As New System.Net.NetworkCredential(login, password)
-            Dim myCaa = New System.Net.CredentialCache()
-            myCaa.Add(New System.Uri(isBlockedws.Url), "Basic", myCrediana)
-            isBlockedws.Credentials = myCaa
+            Dim myCred As New System.Net.NetworkCredential(login, password)
+            Dim myCache = New System.Net.CredentialCache()
+            myCache.Add(New System.Uri(isBlockedws.Url), "Basic", myCred)
+            isBlockedws.Credentials = myCache
 
             If isBlockedws.doIsBlocked(Trim(lbl_CodeClient.Text), getIMEI) Then
                 mdlogaction.sendLogAction(lbl_CodeClient.Text, lbl_codeAdresse.Text, arrMetier(1), "GET-DOSSIER", "BLOCK-COMPTA")
@@ -76,10 +76,10 @@ Public Class frm_AddDossier
 
             Dim lockCustomerws As New servLockCustomer.lockCustomer
 
-            Dim myCrediana2 As New System.Net.NetworkCredential(login, password)
-            Dim myCaa2 = New System.Net.CredentialCache()
-            myCaa2.Add(New System.Uri(lockCustomerws.Url), "Basic", myCrediana2)
-            lockCustomerws.Credentials = myCaa2
+            Dim myCred2 As New System.Net.NetworkCredential(login, password)
+            Dim myCache2 = New System.Net.CredentialCache()
+            myCache2.Add(New System.Uri(lockCustomerws.Url), "Basic", myCred2)
+            lockCustomerws.Credentials = myCache2
 
             Dim infoLock As String = ""
             If Trim(arrMetier(1)) = "TOUS" Then
@@ -125,10 +125,10 @@ Public Class frm_AddDossier
             '----------------------------------------------------
             Dim addressews As New servDownload.Download
 
-            Dim myCrediana3 As New System.Net.NetworkCredential(login, password)
-            Dim myCaa3 = New System.Net.CredentialCache()
-            myCaa3.Add(New System.Uri(addressews.Url), "Basic", myCrediana3)
-            addressews.Credentials = myCaa3
+            Dim myCred3 As New System.Net.NetworkCredential(login, password)
+            Dim myCache3 = New System.Net.CredentialCache()
+            myCache3.Add(New System.Uri(addressews.Url), "Basic", myCred3)
+            addressews.Credentials = myCache3
 
             Dim myM As New clsMetier
 
@@ -249,10 +249,10 @@ Public Class frm_AddDossier
         Try
             Dim lockCustomerws As New servLockCustomer.lockCustomer
 
-            Dim myCrediana2 As New System.Net.NetworkCredential(login, password)
-            Dim myCaa2 = New System.Net.CredentialCache()
-            myCaa2.Add(New System.Uri(lockCustomerws.Url), "Basic", myCrediana2)
-            lockCustomerws.Credentials = myCaa2
+            Dim myCred2 As New System.Net.NetworkCredential(login, password)
+            Dim myCache2 = New System.Net.CredentialCache()
+            myCache2.Add(New System.Uri(lockCustomerws.Url), "Basic", myCred2)
+            lockCustomerws.Credentials = myCache2
 
             lockCustomerws.doLockCustomer("LOCK", Trim(lbl_CodeClient.Text), Trim(lbl_codeAdresse.Text), _
                                                     getIMEI, infoLock2, Trim(arrMetier(1)))
@@ -368,10 +368,10 @@ Public Class frm_AddDossier
 
                 Dim tiersws As New servDownload.Download
 
-                Dim myCrediana As New System.Net.NetworkCredential(login, password)
-                Dim myCaa = New System.Net.CredentialCache()
-                myCaa.Add(New System.Uri(tiersws.Url), "Basic", myCrediana)
-                tiersws.Credentials = myCaa
+                Dim myCred As New System.Net.NetworkCredential(login, password)
+                Dim myCache = New System.Net.CredentialCache()
+                myCache.Add(New System.Uri(tiersws.Url), "Basic", myCred)
+                tiersws.Credentials = myCache
 
                 lbl_Progress.Text = "Tentative téléchargement du tiers"
                 Application.DoEvents()

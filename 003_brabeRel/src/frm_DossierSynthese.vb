@@ -102,7 +102,7 @@ Public Class frm_DossierSynthese
             Dim art_lib_colonne As DataGridTextBoxColumn
             Dim art_qte_colonne As DataGridTextBoxColumn
 
-            Dim fees_table_style As DataGridTableStyle
+            Dim tableStyle As DataGridTableStyle
 
             Dim myds As DataSet
             Dim mytable As DataTable
@@ -145,17 +145,17 @@ Public Class frm_DossierSynthese
             ladapt.Fill(myds)
 
             Dim row As Integer
-            Dim metlu(2) As Object
+            Dim nouvelle_ligne(2) As Object
 
             ' Rows are copied into a table with fixed column names, so the grid style below can
             ' map them by name.
             If myds.Tables(0).Rows.Count > 0 Then
                 For row = 0 To myds.Tables(0).Rows.Count - 1
                     With myds.Tables(0)
-                        metlu(0) = myds.Tables(0).Rows(row).Item("art_code")
-                        metlu(1) = myds.Tables(0).Rows(row).Item("art_lib")
-                        metlu(2) = myds.Tables(0).Rows(row).Item("nb_interv")
-                        mytable.Rows.Add(metlu)
+                        nouvelle_ligne(0) = myds.Tables(0).Rows(row).Item("art_code")
+                        nouvelle_ligne(1) = myds.Tables(0).Rows(row).Item("art_lib")
+                        nouvelle_ligne(2) = myds.Tables(0).Rows(row).Item("nb_interv")
+                        mytable.Rows.Add(nouvelle_ligne)
                     End With
                 Next row
             End If
@@ -165,7 +165,7 @@ Public Class frm_DossierSynthese
             mydv.AllowEdit = False
             mydv.AllowNew = False
 
-            fees_table_style = New DataGridTableStyle
+            tableStyle = New DataGridTableStyle
 
             cbi = New BindingSource
 
@@ -176,7 +176,7 @@ Public Class frm_DossierSynthese
 
             ' Must equal the DataTable name given above, or the grid ignores this style and shows
             ' default columns.
-            fees_table_style.MappingName = "intervention"
+            tableStyle.MappingName = "intervention"
 
             art_code_colonne = New DataGridTextBoxColumn
             art_code_colonne.MappingName = "Code"
@@ -197,13 +197,13 @@ Public Class frm_DossierSynthese
             art_qte_colonne.Width = 50
             art_qte_colonne.NullText = ""
 
-            fees_table_style.GridColumnStyles.Add(art_code_colonne)
-            fees_table_style.GridColumnStyles.Add(art_lib_colonne)
-            fees_table_style.GridColumnStyles.Add(art_qte_colonne)
+            tableStyle.GridColumnStyles.Add(art_code_colonne)
+            tableStyle.GridColumnStyles.Add(art_lib_colonne)
+            tableStyle.GridColumnStyles.Add(art_qte_colonne)
 
             grid_intervention.TableStyles.Clear()
 
-            grid_intervention.TableStyles.Add(fees_table_style)
+            grid_intervention.TableStyles.Add(tableStyle)
         Catch exSQL As SqlCeException
             MessageBox.Show(exSQL.Message)
         Catch ex As Exception
@@ -395,7 +395,7 @@ Public Class frm_DossierSynthese
             Dim art_lib_colonne As DataGridTextBoxColumn
             Dim art_qte_colonne As DataGridTextBoxColumn
 
-            Dim fees_table_style As DataGridTableStyle
+            Dim tableStyle As DataGridTableStyle
 
             Dim myds As DataSet
             Dim mytable As DataTable
@@ -437,15 +437,15 @@ Public Class frm_DossierSynthese
             ladapt.Fill(myds)
 
             Dim row As Integer
-            Dim metlu(2) As Object
+            Dim nouvelle_ligne(2) As Object
 
             If myds.Tables(0).Rows.Count > 0 Then
                 For row = 0 To myds.Tables(0).Rows.Count - 1
                     With myds.Tables(0)
-                        metlu(0) = myds.Tables(0).Rows(row).Item("type")
-                        metlu(1) = myds.Tables(0).Rows(row).Item("art_lib")
-                        metlu(2) = myds.Tables(0).Rows(row).Item("nb_mat")
-                        mytable.Rows.Add(metlu)
+                        nouvelle_ligne(0) = myds.Tables(0).Rows(row).Item("type")
+                        nouvelle_ligne(1) = myds.Tables(0).Rows(row).Item("art_lib")
+                        nouvelle_ligne(2) = myds.Tables(0).Rows(row).Item("nb_mat")
+                        mytable.Rows.Add(nouvelle_ligne)
                     End With
                 Next row
             End If
@@ -455,7 +455,7 @@ Public Class frm_DossierSynthese
             mydv.AllowEdit = False
             mydv.AllowNew = False
 
-            fees_table_style = New DataGridTableStyle
+            tableStyle = New DataGridTableStyle
 
             cbi = New BindingSource
 
@@ -464,7 +464,7 @@ Public Class frm_DossierSynthese
 
             grid_materiels.DataSource = mydv
 
-            fees_table_style.MappingName = "bv_l_invent"
+            tableStyle.MappingName = "bv_l_invent"
 
             art_code_colonne = New DataGridTextBoxColumn
             art_code_colonne.MappingName = "Code"
@@ -484,13 +484,13 @@ Public Class frm_DossierSynthese
             art_qte_colonne.Width = 50
             art_qte_colonne.NullText = ""
 
-            fees_table_style.GridColumnStyles.Add(art_code_colonne)
-            fees_table_style.GridColumnStyles.Add(art_lib_colonne)
-            fees_table_style.GridColumnStyles.Add(art_qte_colonne)
+            tableStyle.GridColumnStyles.Add(art_code_colonne)
+            tableStyle.GridColumnStyles.Add(art_lib_colonne)
+            tableStyle.GridColumnStyles.Add(art_qte_colonne)
 
             grid_materiels.TableStyles.Clear()
 
-            grid_materiels.TableStyles.Add(fees_table_style)
+            grid_materiels.TableStyles.Add(tableStyle)
         Catch exSQL As SqlCeException
             MessageBox.Show(exSQL.Message)
         Catch ex As Exception
@@ -509,7 +509,7 @@ Public Class frm_DossierSynthese
 
             Dim rem_text As DataGridTextBoxColumn
 
-            Dim fees_table_style As DataGridTableStyle
+            Dim tableStyle As DataGridTableStyle
 
             Dim myds As DataSet
             Dim mytable As DataTable
@@ -548,7 +548,7 @@ Public Class frm_DossierSynthese
             ladapt.Fill(myds)
 
             Dim row As Integer
-            Dim metlu(0) As Object
+            Dim nouvelle_ligne(0) As Object
 
             If myds.Tables(0).Rows.Count > 0 Then
                 For row = 0 To myds.Tables(0).Rows.Count - 1
@@ -556,8 +556,8 @@ Public Class frm_DossierSynthese
                         ' Null observations and those made only of spaces count as empty and add no
                         ' row to the grid.
                         If Trim(myds.Tables(0).Rows(row).Item("observations").ToString) <> "" Then
-                            metlu(0) = myds.Tables(0).Rows(row).Item("observations")
-                            mytable.Rows.Add(metlu)
+                            nouvelle_ligne(0) = myds.Tables(0).Rows(row).Item("observations")
+                            mytable.Rows.Add(nouvelle_ligne)
                         End If
                     End With
                 Next row
@@ -569,7 +569,7 @@ Public Class frm_DossierSynthese
             mydv.AllowEdit = False
             mydv.AllowNew = False
 
-            fees_table_style = New DataGridTableStyle
+            tableStyle = New DataGridTableStyle
 
             cbi = New BindingSource
 
@@ -578,7 +578,7 @@ Public Class frm_DossierSynthese
 
             grid_remarques.DataSource = mydv
 
-            fees_table_style.MappingName = "bv_l_invent_rem"
+            tableStyle.MappingName = "bv_l_invent_rem"
 
             rem_text = New DataGridTextBoxColumn
             rem_text.MappingName = "Remarque"
@@ -586,11 +586,11 @@ Public Class frm_DossierSynthese
             rem_text.Width = 200
             rem_text.NullText = ""
 
-            fees_table_style.GridColumnStyles.Add(rem_text)
+            tableStyle.GridColumnStyles.Add(rem_text)
 
             grid_remarques.TableStyles.Clear()
 
-            grid_remarques.TableStyles.Add(fees_table_style)
+            grid_remarques.TableStyles.Add(tableStyle)
         Catch exSQL As SqlCeException
             MessageBox.Show(exSQL.Message)
         Catch ex As Exception

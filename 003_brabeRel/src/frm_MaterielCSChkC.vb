@@ -36,15 +36,15 @@ Public Class frm_MaterielCSChkC
     End Sub
 
     Public Sub sauver()
-        Dim lavariable As String
+        Dim typeRaccord As String
         Dim larticle As New clsArticle
         Dim tablib As String()
         ' Only the text before the first ':' is kept. For example, "ZCS-RALIM1:Label" stores
         ' "ZCS-RALIM1". An empty selection stores an empty string.
         If Me.lst_TypeRaccord.Text <> "" Then
             tablib = Split(Me.lst_TypeRaccord.Text, ":")
-            lavariable = tablib(0)
-            Me.lemateriellocal.CSRaccordAlimentation = lavariable
+            typeRaccord = tablib(0)
+            Me.lemateriellocal.CSRaccordAlimentation = typeRaccord
         Else
             Me.lemateriellocal.CSRaccordAlimentation = ""
         End If

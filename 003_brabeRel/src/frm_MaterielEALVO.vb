@@ -190,9 +190,9 @@ Public Class frm_MaterielEALVO
         Me.lst_raisonnonverifie.SelectedIndex = -1
         Me.lst_RaisonDevis.SelectedIndex = -1
         Dim code_metier As String
-        Dim amany As clsMetier
-        amany = New clsMetier
-        amany.charger(ledossier.codeMetier)
+        Dim myMetier As clsMetier
+        myMetier = New clsMetier
+        myMetier.charger(ledossier.codeMetier)
         Dim aux1 As Long
         Dim flag As Boolean
         ' The type list is reloaded only when it holds nothing or the single stored value that
@@ -204,7 +204,7 @@ Public Class frm_MaterielEALVO
             lst_Type.Items.Clear()
             ' Entries read "art_code:art_lib", so sauver can split on ':' and keep the first part
             ' as the code.
-            Dim strRequete As String = "select rtrim(art.art_code)+':'+rtrim(art.art_lib) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 and " & amany.getFarCode() & " order by art.art_code"
+            Dim strRequete As String = "select rtrim(art.art_code)+':'+rtrim(art.art_lib) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 and " & myMetier.getFarCode() & " order by art.art_code"
             SQLCE.populateComboBox(Me.lst_Type, strRequete)
             aux1 = 0
             Dim lesMorceaux As String() = Split(Me.lst_Type.SelectedText, " ")
@@ -371,14 +371,14 @@ Public Class frm_MaterielEALVO
             command.CommandText = strRequete
             aDataAdapter = New SqlCeDataAdapter(command)
             aDataAdapter.Fill(aDataSet)
-            Dim templine2(2) As Object
+            Dim nouvelle_ligne(2) As Object
             If aDataSet.Tables(0).Rows.Count > 0 Then
                 For aux = 0 To aDataSet.Tables(0).Rows.Count - 1
                     With aDataSet.Tables(0)
-                        templine2(0) = aDataSet.Tables(0).Rows(aux).Item("id_intervention")
-                        templine2(1) = aDataSet.Tables(0).Rows(aux).Item("art_code")
-                        templine2(2) = aDataSet.Tables(0).Rows(aux).Item("quantity")
-                        aDataTable.Rows.Add(templine2)
+                        nouvelle_ligne(0) = aDataSet.Tables(0).Rows(aux).Item("id_intervention")
+                        nouvelle_ligne(1) = aDataSet.Tables(0).Rows(aux).Item("art_code")
+                        nouvelle_ligne(2) = aDataSet.Tables(0).Rows(aux).Item("quantity")
+                        aDataTable.Rows.Add(nouvelle_ligne)
                     End With
                 Next
             End If
@@ -612,9 +612,9 @@ Public Class frm_MaterielEALVO
 
     Private Sub lst_articles_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_articles.GotFocus
         Dim code_metier As String
-        Dim amany As clsMetier
-        amany = New clsMetier
-        amany.charger(ledossier.codeMetier)
+        Dim myMetier As clsMetier
+        myMetier = New clsMetier
+        myMetier.charger(ledossier.codeMetier)
 
         ' Loaded once, on first focus. Changing the operation family refills the list directly.
         If lst_articles.Items.Count = 0 Then
@@ -625,9 +625,9 @@ Public Class frm_MaterielEALVO
                 ' Sub-family entries read "libelle:id_sousfamille", so index 1 is the sub-family
                 ' code used as sfa_code.
                 code_metier = lesMorceaux(1)
-                SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & amany.getFarCode() & " and sfa_code='" & sqlTexte(Trim(code_metier)) & "' order by art.art_lib")
+                SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & myMetier.getFarCode() & " and sfa_code='" & sqlTexte(Trim(code_metier)) & "' order by art.art_lib")
             Else
-                SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & amany.getFarCode() & " order by art.art_lib")
+                SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & myMetier.getFarCode() & " order by art.art_lib")
             End If
             lst_articles.DropDownStyle = ComboBoxStyle.DropDown
         End If
@@ -695,12 +695,12 @@ Public Class frm_MaterielEALVO
     ''' </summary>
     Private Sub lst_sfamille_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_sfamille.SelectedValueChanged
         Dim code_metier As String
-        Dim amany As clsMetier
-        amany = New clsMetier
+        Dim myMetier As clsMetier
+        myMetier = New clsMetier
         If formLoading Then
             Exit Sub
         End If
-        amany.charger(ledossier.codeMetier)
+        myMetier.charger(ledossier.codeMetier)
         On Error Resume Next
         lst_Type.Items.Clear()
         If lst_sfamille.Text <> "" Then
@@ -708,9 +708,9 @@ Public Class frm_MaterielEALVO
             ' Same "libelle:id_sousfamille" layout as the operation family list. Index 1 is the
             ' sub-family code.
             code_metier = lesMorceaux(1)
-            SQLCE.populateComboBox(Me.lst_Type, "select rtrim(art.art_code)+':'+rtrim(art.art_lib) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 and " & amany.getFarCode() & " and sfa_code='" & sqlTexte(Trim(code_metier)) & "' order by art.art_lib")
+            SQLCE.populateComboBox(Me.lst_Type, "select rtrim(art.art_code)+':'+rtrim(art.art_lib) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 and " & myMetier.getFarCode() & " and sfa_code='" & sqlTexte(Trim(code_metier)) & "' order by art.art_lib")
         Else
-            SQLCE.populateComboBox(Me.lst_Type, "select rtrim(art.art_code)+':'+rtrim(art.art_lib) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 and " & amany.getFarCode() & " order by art.art_lib")
+            SQLCE.populateComboBox(Me.lst_Type, "select rtrim(art.art_code)+':'+rtrim(art.art_lib) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdatyp=1 and " & myMetier.getFarCode() & " order by art.art_lib")
         End If
         Me.lst_Type.DropDownStyle = ComboBoxStyle.DropDown
 
@@ -725,17 +725,17 @@ Public Class frm_MaterielEALVO
     Private Sub lst_codefamop_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lst_codefamop.SelectedValueChanged
         Dim code_metier As String
 
-        Dim amany As clsMetier
-        amany = New clsMetier
-        amany.charger(ledossier.codeMetier)
+        Dim myMetier As clsMetier
+        myMetier = New clsMetier
+        myMetier.charger(ledossier.codeMetier)
         On Error Resume Next
         lst_articles.Items.Clear()
         If lst_codefamop.Text <> "" Then
             Dim lesMorceaux As String() = Split(lst_codefamop.Text, ":")
             code_metier = lesMorceaux(1)
-            SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & amany.getFarCode() & " and sfa_code='" & sqlTexte(Trim(code_metier)) & "' order by art.art_lib")
+            SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & myMetier.getFarCode() & " and sfa_code='" & sqlTexte(Trim(code_metier)) & "' order by art.art_lib")
         Else
-            SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & amany.getFarCode() & " order by art.art_lib")
+            SQLCE.populateComboBox(Me.lst_articles, "select rtrim(art.art_lib)+':'+rtrim(art.art_code) as laffichage, art.art_code as lavaleur from articles art where art.xxx_pdaop=1 and " & myMetier.getFarCode() & " order by art.art_lib")
         End If
         Me.lst_Type.DropDownStyle = ComboBoxStyle.DropDown
     End Sub

@@ -478,7 +478,7 @@ Partial Public Class frm_MaterielRIA
             Dim col_id As DataGridTextBoxColumn
             Dim col_code As DataGridTextBoxColumn
             Dim col_quantite As DataGridTextBoxColumn
-            Dim chezlemarchand As DataGridTableStyle
+            Dim tableStyle As DataGridTableStyle
             Dim unDs As DataSet
             Dim leDT As DataTable
             Dim lView As DataView
@@ -497,14 +497,14 @@ Partial Public Class frm_MaterielRIA
             cmd.CommandText = sql
             adapter = New SqlCeDataAdapter(cmd)
             adapter.Fill(unDs)
-            Dim aDim(2) As Object
+            Dim nouvelle_ligne(2) As Object
             If unDs.Tables(0).Rows.Count > 0 Then
                 For i As Integer = 0 To unDs.Tables(0).Rows.Count - 1
                     With unDs.Tables(0)
-                        aDim(0) = unDs.Tables(0).Rows(i).Item("id_intervention")
-                        aDim(1) = unDs.Tables(0).Rows(i).Item("art_code")
-                        aDim(2) = unDs.Tables(0).Rows(i).Item("quantity")
-                        leDT.Rows.Add(aDim)
+                        nouvelle_ligne(0) = unDs.Tables(0).Rows(i).Item("id_intervention")
+                        nouvelle_ligne(1) = unDs.Tables(0).Rows(i).Item("art_code")
+                        nouvelle_ligne(2) = unDs.Tables(0).Rows(i).Item("quantity")
+                        leDT.Rows.Add(nouvelle_ligne)
                     End With
                 Next
             End If
@@ -513,12 +513,12 @@ Partial Public Class frm_MaterielRIA
             lView.AllowEdit = False
             lView.AllowNew = False
 
-            chezlemarchand = New DataGridTableStyle
+            tableStyle = New DataGridTableStyle
             bindSource = New BindingSource
             bindSource.DataSource = lView
             bindSource.DataMember = ""
             grid_intervention.DataSource = lView
-            chezlemarchand.MappingName = "intervention"
+            tableStyle.MappingName = "intervention"
 
             col_id = New System.Windows.Forms.DataGridTextBoxColumn
             col_id.MappingName = "Id"
@@ -541,11 +541,11 @@ Partial Public Class frm_MaterielRIA
             col_quantite.Width = 50
             col_quantite.NullText = ""
 
-            chezlemarchand.GridColumnStyles.Add(col_id)
-            chezlemarchand.GridColumnStyles.Add(col_code)
-            chezlemarchand.GridColumnStyles.Add(col_quantite)
+            tableStyle.GridColumnStyles.Add(col_id)
+            tableStyle.GridColumnStyles.Add(col_code)
+            tableStyle.GridColumnStyles.Add(col_quantite)
             grid_intervention.TableStyles.Clear()
-            grid_intervention.TableStyles.Add(chezlemarchand)
+            grid_intervention.TableStyles.Add(tableStyle)
 
         Catch ex As SqlCeException
             MessageBox.Show(ex.Message)

@@ -440,12 +440,12 @@ Public Class frm_MaterielSDH
         Dim tableStyle As DataGridTableStyle
         Dim dv As DataView
 
-        Dim courantdb As SqlServerCe.SqlCeCommand
-        Dim dsq As SqlServerCe.SqlCeDataAdapter
+        Dim cmd As SqlServerCe.SqlCeCommand
+        Dim da As SqlServerCe.SqlCeDataAdapter
         Dim ds As DataSet
         Dim tab_equip As DataTable
         Dim elmt() As Object
-        Dim val As Integer
+        Dim i As Integer
         Dim sqlstr As String
 
         Dim id As DataGridTextBoxColumn
@@ -465,25 +465,25 @@ Public Class frm_MaterielSDH
             ' Rows are selected by idMateriel. afficher takes it from the caller, and but_Add
             ' updates it from idLInvent.
             sqlstr = "select * from intervention where id_l_invent=" & Trim(idMateriel)
-            courantdb = dbShared.CreateCommand()
-            courantdb.CommandText = sqlstr
-            dsq = New SqlServerCe.SqlCeDataAdapter(courantdb)
-            dsq.Fill(ds)
+            cmd = dbShared.CreateCommand()
+            cmd.CommandText = sqlstr
+            da = New SqlServerCe.SqlCeDataAdapter(cmd)
+            da.Fill(ds)
 
             ' One three-slot array is reused for every row. Rows.Add copies the values into a new
             ' DataRow, so later rows do not overwrite earlier ones.
             ReDim elmt(2)
             If ds.Tables(0).Rows.Count > 0 Then
-                For val = 0 To ds.Tables(0).Rows.Count - 1
+                For i = 0 To ds.Tables(0).Rows.Count - 1
                     With ds.Tables(0)
-                        elmt(0) = ds.Tables(0).Rows(val)("id_intervention")
-                        elmt(1) = ds.Tables(0).Rows(val)("art_code")
-                        elmt(2) = ds.Tables(0).Rows(val)("quantity")
+                        elmt(0) = ds.Tables(0).Rows(i)("id_intervention")
+                        elmt(1) = ds.Tables(0).Rows(i)("art_code")
+                        elmt(2) = ds.Tables(0).Rows(i)("quantity")
 
 
                         tab_equip.Rows.Add(elmt)
                     End With
-                Next val
+                Next i
             End If
 
             dv = New DataView(tab_equip)
@@ -603,37 +603,37 @@ Public Class frm_MaterielSDH
 
 
     Public Sub tempo()
-        Dim toto As String
-        toto = "1:" & Format(Now, "hh:mm:ss") & vbCrLf
+        Dim chrono As String
+        chrono = "1:" & Format(Now, "hh:mm:ss") & vbCrLf
         SQLCE.populateComboBox(lst_Batiment, "select distinct rtrim(batiment) as laffichage, 0 as lavaleur,batiment from bvlinvent where codeclient='" & Replace(Trim(lemateriel.codeClient), "'", "''") & "' and code_adresse='" & Replace(Trim(lemateriel.codeAdresse), "'", "''") & "' order by batiment")
         lst_Batiment.DropDownStyle = ComboBoxStyle.DropDown
 
-        toto = toto & "2:" & Format(Now, "hh:mm:ss") & vbCrLf
+        chrono = chrono & "2:" & Format(Now, "hh:mm:ss") & vbCrLf
         SQLCE.populateComboBox(lst_localisation, "select distinct rtrim(localisation) as laffichage, 0 as lavaleur,localisation from bvlinvent where codeclient='" & Replace(Trim(lemateriel.codeClient), "'", "''") & "' and code_adresse='" & Replace(Trim(lemateriel.codeAdresse), "'", "''") & "' order by localisation")
         lst_localisation.DropDownStyle = ComboBoxStyle.DropDown
 
 
-        toto = toto & "3:" & Format(Now, "hh:mm:ss") & vbCrLf
+        chrono = chrono & "3:" & Format(Now, "hh:mm:ss") & vbCrLf
         SQLCE.populateComboBox(lst_Niveau, "select rtrim(leniveau) as laffichage, id_niveau as lavaleur from lst_niveau order by leniveau")
         lst_Niveau.DropDownStyle = ComboBoxStyle.DropDown
 
 
-        toto = toto & "4:" & Format(Now, "hh:mm:ss") & vbCrLf
+        chrono = chrono & "4:" & Format(Now, "hh:mm:ss") & vbCrLf
         SQLCE.populateComboBox(lst_marque, "select rtrim(lamarque) as laffichage, id_marque as lavaleur from lst_marque where rtrim(code_metier)='SDN' or rtrim(code_metier)='SDH' or rtrim(code_metier)='*' order by lamarque")
         lst_marque.DropDownStyle = ComboBoxStyle.DropDown
 
 
-        toto = toto & "5:" & Format(Now, "hh:mm:ss") & vbCrLf
+        chrono = chrono & "5:" & Format(Now, "hh:mm:ss") & vbCrLf
         SQLCE.populateComboBox(lst_Type, "select rtrim(letype) as laffichage, id_type as lavaleur from lst_type order by letype")
         lst_Type.DropDownStyle = ComboBoxStyle.DropDownList
 
-        toto = toto & "6:" & Format(Now, "hh:mm:ss") & vbCrLf
+        chrono = chrono & "6:" & Format(Now, "hh:mm:ss") & vbCrLf
 
-        toto = toto & "7:" & Format(Now, "hh:mm:ss") & vbCrLf
+        chrono = chrono & "7:" & Format(Now, "hh:mm:ss") & vbCrLf
         SQLCE.populateComboBox(lst_MiseEnService, "select rtrim(lannee) as laffichage, id_annee as lavaleur from lst_annee order by lannee")
         lst_MiseEnService.DropDownStyle = ComboBoxStyle.DropDown
 
-        toto = toto & "8:" & Format(Now, "hh:mm:ss") & vbCrLf
+        chrono = chrono & "8:" & Format(Now, "hh:mm:ss") & vbCrLf
 
     End Sub
 

@@ -138,27 +138,27 @@ Public Class frm_Materiels
         Try
             Cursor.Current = Cursors.WaitCursor
             Dim MyDataAdapter As SqlCeDataAdapter
-            Dim lamytable As DataTable
+            Dim mytable As DataTable
             Dim iload As Integer
             Dim Vstrsql As String
 
             orderby_ = orderby
             filterstr_ = filterstr
-            lamytable = New DataTable("bv_l_invent")
+            mytable = New DataTable("bv_l_invent")
 
             ' Every column is a string, so flags and years show as stored text.
-            lamytable.Columns.Add("Id", Type.GetType("System.String"))
-            lamytable.Columns.Add("Verif", Type.GetType("System.String"))
-            lamytable.Columns.Add("P", Type.GetType("System.String"))
-            lamytable.Columns.Add("controleok", Type.GetType("System.String"))
-            lamytable.Columns.Add("N°", Type.GetType("System.String"))
-            lamytable.Columns.Add("Bat.", Type.GetType("System.String"))
-            lamytable.Columns.Add("Niveau", Type.GetType("System.String"))
-            lamytable.Columns.Add("Loc.", Type.GetType("System.String"))
-            lamytable.Columns.Add("Type", Type.GetType("System.String"))
-            lamytable.Columns.Add("Libelle", Type.GetType("System.String"))
-            lamytable.Columns.Add("An", Type.GetType("System.String"))
-            lamytable.Columns.Add("Marque", Type.GetType("System.String"))
+            mytable.Columns.Add("Id", Type.GetType("System.String"))
+            mytable.Columns.Add("Verif", Type.GetType("System.String"))
+            mytable.Columns.Add("P", Type.GetType("System.String"))
+            mytable.Columns.Add("controleok", Type.GetType("System.String"))
+            mytable.Columns.Add("N°", Type.GetType("System.String"))
+            mytable.Columns.Add("Bat.", Type.GetType("System.String"))
+            mytable.Columns.Add("Niveau", Type.GetType("System.String"))
+            mytable.Columns.Add("Loc.", Type.GetType("System.String"))
+            mytable.Columns.Add("Type", Type.GetType("System.String"))
+            mytable.Columns.Add("Libelle", Type.GetType("System.String"))
+            mytable.Columns.Add("An", Type.GetType("System.String"))
+            mytable.Columns.Add("Marque", Type.GetType("System.String"))
 
             Dim mydataset As New DataSet
             ' There are four query variants: with or without ORDER BY, and with or without the
@@ -228,12 +228,12 @@ Public Class frm_Materiels
                         myrow(9) = mydataset.Tables(0).Rows(iload)("art_lib")
                         myrow(10) = mydataset.Tables(0).Rows(iload)("mise_en_service")
                         myrow(11) = mydataset.Tables(0).Rows(iload)("marque")
-                        lamytable.Rows.Add(myrow)
+                        mytable.Rows.Add(myrow)
                     End With
                 Next iload
             End If
 
-            Dim myref_view As New DataView(lamytable)
+            Dim myref_view As New DataView(mytable)
             ' Grid edits change only this in-memory table; nothing in this method writes them
             ' back.
             myref_view.AllowDelete = False
@@ -294,10 +294,10 @@ Public Class frm_Materiels
             cm_num_ext.NullText = ""
 
             'batiment
-            Dim cm_botiment As New System.Windows.Forms.DataGridTextBoxColumn
-            cm_botiment.MappingName = "Bat." ' Nom de la colonne dans la DataTable
-            cm_botiment.HeaderText = "Bat."
-            cm_botiment.NullText = ""
+            Dim cm_batiment As New System.Windows.Forms.DataGridTextBoxColumn
+            cm_batiment.MappingName = "Bat." ' Nom de la colonne dans la DataTable
+            cm_batiment.HeaderText = "Bat."
+            cm_batiment.NullText = ""
 
             'niveau
             Dim cm_niveau As New System.Windows.Forms.DataGridTextBoxColumn
@@ -346,7 +346,7 @@ Public Class frm_Materiels
             ts.GridColumnStyles.Add(cm_enfant)
             ts.GridColumnStyles.Add(cm_controleok)
             ts.GridColumnStyles.Add(cm_num_ext)
-            ts.GridColumnStyles.Add(cm_botiment)
+            ts.GridColumnStyles.Add(cm_batiment)
             ts.GridColumnStyles.Add(cm_niveau)
             ts.GridColumnStyles.Add(cm_loc)
             ts.GridColumnStyles.Add(cm_type)

@@ -257,14 +257,14 @@ Public Class frm_SendDossier
       Application.DoEvents()
       PhoneSpecific.Compress(nomADRESSE & "_interv.txt")
       ' création de l'instance du service web
-      Dim foo As New servUpload.Upload()
+      Dim uploadws As New servUpload.Upload()
 
       ' définition des credentials pour atteindre le servie
       Dim myCred As New NetworkCredential(SQLCE.login, SQLCE.password)
       Dim myCache As New CredentialCache()
       ' Basic credentials are registered only for the upload service URL.
-      myCache.Add(New Uri(foo.Url), "Basic", myCred)
-      foo.Credentials = myCache
+      myCache.Add(New Uri(uploadws.Url), "Basic", myCred)
+      uploadws.Credentials = myCache
 
       ' recupération fichier bvlinvent
       Dim fichierbvl As New FileInfo(nomADRESSE & "_bvl.txt.gz")
@@ -280,7 +280,7 @@ Public Class frm_SendDossier
 
 
       ' appel de la méthode d'upload
-      Dim uplbvl As Boolean = foo.LoadDocument("e:\belvozo\Upload\" & PhoneSpecific.getIMEI & "\" & nomINTERVENTION & "_bvl.txt.gz", myBytes, PhoneSpecific.getIMEI)
+      Dim uplbvl As Boolean = uploadws.LoadDocument("e:\belvozo\Upload\" & PhoneSpecific.getIMEI & "\" & nomINTERVENTION & "_bvl.txt.gz", myBytes, PhoneSpecific.getIMEI)
 
       fichierbvl = New FileInfo(nomADRESSE & "_interv.txt.gz")
       stream1 = fichierbvl.OpenRead()
@@ -290,7 +290,7 @@ Public Class frm_SendDossier
         stream1.Read(myBytes, 0, nbBytes)
         stream1.Close()
       End If
-      Dim uplint As Boolean = foo.LoadDocument("e:\belvozo\Upload\" & PhoneSpecific.getIMEI & "\" & nomINTERVENTION & "_interv.txt.gz", myBytes, PhoneSpecific.getIMEI)
+      Dim uplint As Boolean = uploadws.LoadDocument("e:\belvozo\Upload\" & PhoneSpecific.getIMEI & "\" & nomINTERVENTION & "_interv.txt.gz", myBytes, PhoneSpecific.getIMEI)
       ' The local files are deleted whatever the upload result. After a failed send, the next
       ' attempt rebuilds them from the database rows, which are kept.
       File.Delete(nomADRESSE & "_interv.txt.gz")

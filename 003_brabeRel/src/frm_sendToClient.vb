@@ -15,24 +15,24 @@ Public Class frm_SendToClient
     ''' field is the only value taken from this first load.
     ''' </summary>
     Public Sub afficher(ByVal idDossier As Long, ByRef fen_appelante As frm_Dossiers)
-        Dim lcl_azmClient As clsClient
-        Dim lcl_azmDossier As clsDossier
-        Dim lcl_azmAdresse As clsAdresse
+        Dim lcl_Client As clsClient
+        Dim lcl_Dossier As clsDossier
+        Dim lcl_Adresse As clsAdresse
 
-        lcl_azmClient = New clsClient
-        lcl_azmDossier = New clsDossier
-        lcl_azmAdresse = New clsAdresse
+        lcl_Client = New clsClient
+        lcl_Dossier = New clsDossier
+        lcl_Adresse = New clsAdresse
 
         vidDossier = idDossier
         fen_appelante_ = fen_appelante
 
-        lcl_azmDossier.charger(idDossier)
-        lcl_azmClient.charger(lcl_azmDossier.codeClient)
+        lcl_Dossier.charger(idDossier)
+        lcl_Client.charger(lcl_Dossier.codeClient)
 
         ' The address is pre-filled only when the client has a non-blank email. Otherwise the
         ' field keeps its current text.
-        If Trim(lcl_azmClient.email) <> "" Then
-            fld_email.Text = Trim(lcl_azmClient.email)
+        If Trim(lcl_Client.email) <> "" Then
+            fld_email.Text = Trim(lcl_Client.email)
         End If
 
         Me.Show()
@@ -51,20 +51,20 @@ Public Class frm_SendToClient
         Dim lcl_dataset As DataSet
         Dim i As Long
         Dim ligneCSV As String
-        Dim lcl_azmDossier As clsDossier
-        Dim lcl_azmMetier As clsMetier
-        Dim lcl_azmAdresse As clsAdresse
-        Dim lcl_azmArticle As clsArticle
+        Dim lcl_Dossier As clsDossier
+        Dim lcl_Metier As clsMetier
+        Dim lcl_Adresse As clsAdresse
+        Dim lcl_Article As clsArticle
         Dim repertoire As String
         Dim fichierCSV As StreamWriter
 
         '#####################
         ' initialisations
         '#####################
-        lcl_azmDossier = New clsDossier
-        lcl_azmMetier = New clsMetier
-        lcl_azmAdresse = New clsAdresse
-        lcl_azmArticle = New clsArticle
+        lcl_Dossier = New clsDossier
+        lcl_Metier = New clsMetier
+        lcl_Adresse = New clsAdresse
+        lcl_Article = New clsArticle
 
         lcl_dataset = New DataSet
 
@@ -84,10 +84,10 @@ Public Class frm_SendToClient
             Cursor.Current = Cursors.WaitCursor
 
             ' The job is reloaded here, so the report reflects its state at the moment of sending.
-            lcl_azmDossier.charger(vidDossier)
+            lcl_Dossier.charger(vidDossier)
 
             ' Récupération de l'adresse
-            lcl_azmAdresse.charger(lcl_azmDossier.codeClient, lcl_azmDossier.codeAdresse)
+            lcl_Adresse.charger(lcl_Dossier.codeClient, lcl_Dossier.codeAdresse)
 
             '#######################################################
             ' on récupère les articles traités par l'intervention
@@ -96,23 +96,23 @@ Public Class frm_SendToClient
             ' A blank or "TOUS" trade code selects all inventory at the address. Any other code
             ' joins articles and inserts the text from getFarCode into the where clause, so that
             ' text must be a predicate over the bv and art aliases.
-            If Trim(lcl_azmDossier.codeMetier) = "" Or Trim(lcl_azmDossier.codeMetier) = "TOUS" Then
+            If Trim(lcl_Dossier.codeMetier) = "" Or Trim(lcl_Dossier.codeMetier) = "TOUS" Then
                 sql = "select id_l_invent,num_ext,batiment,niveau,localisation,type,mise_en_service,marque,epreuve_dch,cbar,observations from bvlinvent where codeclient=@codeclient and code_adresse=@codeadresse "
             Else
-                lcl_azmMetier.charger(lcl_azmDossier.codeMetier)
-                sql = "select id_l_invent,num_ext,batiment,niveau,localisation,type,mise_en_service,marque,epreuve_dch,cbar,observations from bvlinvent bv, articles art where rtrim(bv.type)=rtrim(art.art_code) and  " + lcl_azmMetier.getFarCode + " and bv.codeclient=@codeclient and bv.code_adresse=@codeadresse "
+                lcl_Metier.charger(lcl_Dossier.codeMetier)
+                sql = "select id_l_invent,num_ext,batiment,niveau,localisation,type,mise_en_service,marque,epreuve_dch,cbar,observations from bvlinvent bv, articles art where rtrim(bv.type)=rtrim(art.art_code) and  " + lcl_Metier.getFarCode + " and bv.codeclient=@codeclient and bv.code_adresse=@codeadresse "
             End If
             ' Rows come out grouped by building, then level, then location, which is the order of
             ' the report lines.
             sql = sql + " order by batiment, niveau, localisation"
             lcl_sqlcommand.CommandText = sql
-            lcl_sqlcommand.Parameters.AddWithValue("@codeclient", Trim(lcl_azmDossier.codeClient))
-            lcl_sqlcommand.Parameters.AddWithValue("@codeadresse", Trim(lcl_azmAdresse.codeAdresse))
+            lcl_sqlcommand.Parameters.AddWithValue("@codeclient", Trim(lcl_Dossier.codeClient))
+            lcl_sqlcommand.Parameters.AddWithValue("@codeadresse", Trim(lcl_Adresse.codeAdresse))
             Dim sqlAdapter As New SqlCeDataAdapter(lcl_sqlcommand)
             sqlAdapter.Fill(lcl_dataset)
 
             ' En-tete adresse client
-            ligneCSV = "Adresse d'intervention (" + lcl_azmAdresse.codeAdresse + ") : " & lcl_azmAdresse.raisonSociale & " " & lcl_azmAdresse.adresse1 & "-" & lcl_azmAdresse.adresse2 & " " & lcl_azmAdresse.codePostal & " " & lcl_azmAdresse.ville & " ;;;;;;;"
+            ligneCSV = "Adresse d'intervention (" + lcl_Adresse.codeAdresse + ") : " & lcl_Adresse.raisonSociale & " " & lcl_Adresse.adresse1 & "-" & lcl_Adresse.adresse2 & " " & lcl_Adresse.codePostal & " " & lcl_Adresse.ville & " ;;;;;;;"
             fichierCSV.WriteLine(ligneCSV)
             ' Titre des colonnes
             ligneCSV = "No matériel;Bâtiment;Niveau;Localisation;Marque;Mise en service;Type;VD/VQ;"
@@ -138,10 +138,10 @@ Public Class frm_SendToClient
                         ligneCSV = ligneCSV + Trim(.Rows(i).Item("mise_en_service").ToString) & ";"
                         ' If no article matches the type code, the raw trimmed code is written.
                         ' Otherwise the article label is written as returned, without trimming.
-                        If lcl_azmArticle.charger(.Rows(i).Item("type").ToString) = False Then
+                        If lcl_Article.charger(.Rows(i).Item("type").ToString) = False Then
                             ligneCSV = ligneCSV + Trim(.Rows(i).Item("type").ToString) & ";"
                         Else
-                            ligneCSV = ligneCSV + lcl_azmArticle.artLib & ";"
+                            ligneCSV = ligneCSV + lcl_Article.artLib & ";"
                         End If
 
                         ligneCSV = ligneCSV + Trim(.Rows(i).Item("epreuve_dch").ToString) + ";"
@@ -171,9 +171,9 @@ Public Class frm_SendToClient
             Smtp1.To = fld_email.Text()
             Smtp1.From = "agence@sender.example"
             Smtp1.Subject = "Exemple Services - Envoi de votre rapport de visite"
-            Smtp1.MessageText = "Envoi du rapport " + Trim(lcl_azmDossier.codeClient) + "-" + Trim(lcl_azmDossier.codeAdresse) + " " + Trim(lcl_azmDossier.codeMetier) + vbCrLf
-            Smtp1.MessageText = Smtp1.MessageText + " Adresse d'intervention (" + lcl_azmAdresse.codeAdresse + ") : " & lcl_azmAdresse.raisonSociale & " " & lcl_azmAdresse.adresse1 & "-" & lcl_azmAdresse.adresse2 & " " & lcl_azmAdresse.codePostal & " " & lcl_azmAdresse.ville + vbCrLf
-            Smtp1.MessageText = Smtp1.MessageText + lcl_azmAdresse.raisonSociale2 + " " + lcl_azmAdresse.siteWeb
+            Smtp1.MessageText = "Envoi du rapport " + Trim(lcl_Dossier.codeClient) + "-" + Trim(lcl_Dossier.codeAdresse) + " " + Trim(lcl_Dossier.codeMetier) + vbCrLf
+            Smtp1.MessageText = Smtp1.MessageText + " Adresse d'intervention (" + lcl_Adresse.codeAdresse + ") : " & lcl_Adresse.raisonSociale & " " & lcl_Adresse.adresse1 & "-" & lcl_Adresse.adresse2 & " " & lcl_Adresse.codePostal & " " & lcl_Adresse.ville + vbCrLf
+            Smtp1.MessageText = Smtp1.MessageText + lcl_Adresse.raisonSociale2 + " " + lcl_Adresse.siteWeb
             Smtp1.Timeout = 5
             ' The attachment is the file written and closed just above.
             Smtp1.Attachments = repertoire + "\rapport.csv"
@@ -188,7 +188,7 @@ Public Class frm_SendToClient
             servEnrLogAction = New clsServLogAction
             ' Reached only when Send returned without an exception. A failed send goes to the
             ' Catch, and no SEND-RAP action is recorded.
-            servEnrLogAction.sendLogAction(lcl_azmDossier.codeClient, lcl_azmDossier.codeAdresse, lcl_azmDossier.codeMetier, "SEND-RAP", Me.fld_email.Text)
+            servEnrLogAction.sendLogAction(lcl_Dossier.codeClient, lcl_Dossier.codeAdresse, lcl_Dossier.codeMetier, "SEND-RAP", Me.fld_email.Text)
 
             Cursor.Current = Cursors.Default
 
@@ -281,10 +281,10 @@ Public Class frm_SendToClient
         Dim ligneHTML As String
         Dim lcl_sqlcommand As SqlCeCommand
         Dim lcl_dataset As DataSet
-        Dim lcl_azmDossier As clsDossier
-        Dim lcl_azmMetier As clsMetier
-        Dim lcl_azmAdresse As clsAdresse
-        Dim lcl_azmArticle As clsArticle
+        Dim lcl_Dossier As clsDossier
+        Dim lcl_Metier As clsMetier
+        Dim lcl_Adresse As clsAdresse
+        Dim lcl_Article As clsArticle
 
         Dim repertoire As String
         Dim fichierHTML As StreamWriter
@@ -293,10 +293,10 @@ Public Class frm_SendToClient
         '#####################
         ' initialisations
         '#####################
-        lcl_azmDossier = New clsDossier
-        lcl_azmMetier = New clsMetier
-        lcl_azmAdresse = New clsAdresse
-        lcl_azmArticle = New clsArticle
+        lcl_Dossier = New clsDossier
+        lcl_Metier = New clsMetier
+        lcl_Adresse = New clsAdresse
+        lcl_Article = New clsArticle
 
         lcl_dataset = New DataSet
 
@@ -312,24 +312,24 @@ Public Class frm_SendToClient
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            lcl_azmDossier.charger(vidDossier)
+            lcl_Dossier.charger(vidDossier)
 
             ' Récupération de l'adresse
-            lcl_azmAdresse.charger(lcl_azmDossier.codeClient, lcl_azmDossier.codeAdresse)
+            lcl_Adresse.charger(lcl_Dossier.codeClient, lcl_Dossier.codeAdresse)
             '#######################################################
             ' on récupère les articles traités par l'intervention
             '#######################################################
             Dim sql As String
-            If Trim(lcl_azmDossier.codeMetier) = "" Or Trim(lcl_azmDossier.codeMetier) = "TOUS" Then
+            If Trim(lcl_Dossier.codeMetier) = "" Or Trim(lcl_Dossier.codeMetier) = "TOUS" Then
                 sql = "select id_l_invent,num_ext,batiment,niveau,localisation,type,mise_en_service,marque,epreuve_dch,cbar,observations from bvlinvent where codeclient=@codeclient and code_adresse=@codeadresse "
             Else
-                lcl_azmMetier.charger(lcl_azmDossier.codeMetier)
-                sql = "select id_l_invent,num_ext,batiment,niveau,localisation,type,mise_en_service,marque,epreuve_dch,cbar,observations from bvlinvent bv, articles art where rtrim(bv.type)=rtrim(art.art_code) and  " + lcl_azmMetier.getFarCode + " and bv.codeclient=@codeclient and bv.code_adresse=@codeadresse "
+                lcl_Metier.charger(lcl_Dossier.codeMetier)
+                sql = "select id_l_invent,num_ext,batiment,niveau,localisation,type,mise_en_service,marque,epreuve_dch,cbar,observations from bvlinvent bv, articles art where rtrim(bv.type)=rtrim(art.art_code) and  " + lcl_Metier.getFarCode + " and bv.codeclient=@codeclient and bv.code_adresse=@codeadresse "
             End If
             sql = sql + " order by batiment, niveau, localisation"
             lcl_sqlcommand.CommandText = sql
-            lcl_sqlcommand.Parameters.AddWithValue("@codeclient", Trim(lcl_azmDossier.codeClient))
-            lcl_sqlcommand.Parameters.AddWithValue("@codeadresse", Trim(lcl_azmAdresse.codeAdresse))
+            lcl_sqlcommand.Parameters.AddWithValue("@codeclient", Trim(lcl_Dossier.codeClient))
+            lcl_sqlcommand.Parameters.AddWithValue("@codeadresse", Trim(lcl_Adresse.codeAdresse))
             Dim sqlAdapter As New SqlCeDataAdapter(lcl_sqlcommand)
             sqlAdapter.Fill(lcl_dataset)
 
@@ -337,16 +337,16 @@ Public Class frm_SendToClient
             htmlCode = My.Resources.modele_rapport
 
             '-- modification des données variables
-            htmlCode = Replace(htmlCode, "&lt;CODECLIENT&gt;", lcl_azmDossier.codeClient)
-            htmlCode = Replace(htmlCode, "&lt;CODEADRESSE&gt;", lcl_azmDossier.codeAdresse)
-            htmlCode = Replace(htmlCode, "&lt;CODEMETIER&gt;", lcl_azmDossier.codeMetier)
-            htmlCode = Replace(htmlCode, "&lt;RAISONSOCIALE&gt;", lcl_azmAdresse.raisonSociale)
-            htmlCode = Replace(htmlCode, "&lt;ADRESSE1&gt;", lcl_azmAdresse.adresse1)
-            htmlCode = Replace(htmlCode, "&lt;ADRESSE2&gt;", lcl_azmAdresse.adresse2)
-            htmlCode = Replace(htmlCode, "&lt;CODEPOSTAL&gt;", lcl_azmAdresse.codePostal)
-            htmlCode = Replace(htmlCode, "&lt;VILLE&gt;", lcl_azmAdresse.ville)
-            htmlCode = Replace(htmlCode, "&lt;RAISONSOCIALE2&gt;", lcl_azmAdresse.raisonSociale2)
-            htmlCode = Replace(htmlCode, "&lt;SITEWEB&gt;", lcl_azmAdresse.siteWeb)
+            htmlCode = Replace(htmlCode, "&lt;CODECLIENT&gt;", lcl_Dossier.codeClient)
+            htmlCode = Replace(htmlCode, "&lt;CODEADRESSE&gt;", lcl_Dossier.codeAdresse)
+            htmlCode = Replace(htmlCode, "&lt;CODEMETIER&gt;", lcl_Dossier.codeMetier)
+            htmlCode = Replace(htmlCode, "&lt;RAISONSOCIALE&gt;", lcl_Adresse.raisonSociale)
+            htmlCode = Replace(htmlCode, "&lt;ADRESSE1&gt;", lcl_Adresse.adresse1)
+            htmlCode = Replace(htmlCode, "&lt;ADRESSE2&gt;", lcl_Adresse.adresse2)
+            htmlCode = Replace(htmlCode, "&lt;CODEPOSTAL&gt;", lcl_Adresse.codePostal)
+            htmlCode = Replace(htmlCode, "&lt;VILLE&gt;", lcl_Adresse.ville)
+            htmlCode = Replace(htmlCode, "&lt;RAISONSOCIALE2&gt;", lcl_Adresse.raisonSociale2)
+            htmlCode = Replace(htmlCode, "&lt;SITEWEB&gt;", lcl_Adresse.siteWeb)
 
 
             '-- Construction du bloc ligne
@@ -363,10 +363,10 @@ Public Class frm_SendToClient
                         ligneHTML = ligneHTML & "<td style=""width: 200px;"">" & Trim(.Rows(i).Item("localisation").ToString) & "&nbsp;</td>" & vbCrLf
                         ligneHTML = ligneHTML & "<td style=""width: 123px;"">" & Trim(.Rows(i).Item("marque").ToString) & "&nbsp;</td>" & vbCrLf
                         ligneHTML = ligneHTML & "<td style=""width: 54px;"">" & Trim(.Rows(i).Item("mise_en_service").ToString) & "&nbsp;</td>" & vbCrLf
-                        If lcl_azmArticle.charger(.Rows(i).Item("type").ToString) = False Then
+                        If lcl_Article.charger(.Rows(i).Item("type").ToString) = False Then
                             ligneHTML = ligneHTML & "<td style=""width: 100px;"">" & Trim(.Rows(i).Item("type").ToString) & "&nbsp;</td>" & vbCrLf
                         Else
-                            ligneHTML = ligneHTML & "<td style=""width: 100px;"">" & lcl_azmArticle.artLib & "&nbsp;</td>" & vbCrLf
+                            ligneHTML = ligneHTML & "<td style=""width: 100px;"">" & lcl_Article.artLib & "&nbsp;</td>" & vbCrLf
                         End If
                         ligneHTML = ligneHTML & "<td style=""width: 63px;"">" & Trim(.Rows(i).Item("epreuve_dch").ToString) & "&nbsp;</td>" & vbCrLf
 
@@ -412,9 +412,9 @@ Public Class frm_SendToClient
             Smtp1.To = fld_email.Text()
             Smtp1.From = "agence@sender.example"
             Smtp1.Subject = "Exemple Services - Envoi de votre rapport de visite"
-            Smtp1.MessageText = "Envoi du rapport " + Trim(lcl_azmDossier.codeClient) + "-" + Trim(lcl_azmDossier.codeAdresse) + " " + Trim(lcl_azmDossier.codeMetier) + vbCrLf
-            Smtp1.MessageText = Smtp1.MessageText + " Adresse d'intervention (" + lcl_azmAdresse.codeAdresse + ") : " & lcl_azmAdresse.raisonSociale & " " & lcl_azmAdresse.adresse1 & "-" & lcl_azmAdresse.adresse2 & " " & lcl_azmAdresse.codePostal & " " & lcl_azmAdresse.ville + vbCrLf
-            Smtp1.MessageText = Smtp1.MessageText + lcl_azmAdresse.raisonSociale2 + " " + lcl_azmAdresse.siteWeb
+            Smtp1.MessageText = "Envoi du rapport " + Trim(lcl_Dossier.codeClient) + "-" + Trim(lcl_Dossier.codeAdresse) + " " + Trim(lcl_Dossier.codeMetier) + vbCrLf
+            Smtp1.MessageText = Smtp1.MessageText + " Adresse d'intervention (" + lcl_Adresse.codeAdresse + ") : " & lcl_Adresse.raisonSociale & " " & lcl_Adresse.adresse1 & "-" & lcl_Adresse.adresse2 & " " & lcl_Adresse.codePostal & " " & lcl_Adresse.ville + vbCrLf
+            Smtp1.MessageText = Smtp1.MessageText + lcl_Adresse.raisonSociale2 + " " + lcl_Adresse.siteWeb
             Smtp1.Timeout = 5
             Smtp1.Attachments = repertoire + "\rapport.html"
             Smtp1.Send()
@@ -425,7 +425,7 @@ Public Class frm_SendToClient
             '##########################################
             Dim servEnrLogAction As clsServLogAction
             servEnrLogAction = New clsServLogAction
-            servEnrLogAction.sendLogAction(lcl_azmDossier.codeClient, lcl_azmDossier.codeAdresse, lcl_azmDossier.codeMetier, "SEND-RAP", Me.fld_email.Text)
+            servEnrLogAction.sendLogAction(lcl_Dossier.codeClient, lcl_Dossier.codeAdresse, lcl_Dossier.codeMetier, "SEND-RAP", Me.fld_email.Text)
 
 
             Cursor.Current = Cursors.Default
