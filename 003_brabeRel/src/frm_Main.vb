@@ -55,20 +55,20 @@ Public Class frm_Main
             da = New SqlServerCe.SqlCeDataAdapter(cmd)
             d_datas = New DataSet
             da.Fill(d_datas)
-            Dim packageName As String
+            Dim statut As String
             lbl_NbNonOuverts.Text = "0"
             lbl_NbOuverts.Text = "0"
             lbl_Valides.Text = "0"
             For i = 0 To d_datas.Tables(0).Rows.Count - 1
                 With d_datas.Tables(0)
-                    packageName = .Rows(i).Item("sd").ToString
-                    If Trim(packageName) = "PENDING" Then
+                    statut = .Rows(i).Item("sd").ToString
+                    If Trim(statut) = "PENDING" Then
                         lbl_NbNonOuverts.Text = .Rows(i).Item("nbstatut").ToString
                     End If
-                    If Trim(packageName) = "OPENED" Then
+                    If Trim(statut) = "OPENED" Then
                         lbl_NbOuverts.Text = .Rows(i).Item("nbstatut").ToString
                     End If
-                    If Trim(packageName) = "VALIDATED" Then
+                    If Trim(statut) = "VALIDATED" Then
                         lbl_Valides.Text = .Rows(i).Item("nbstatut").ToString
                     End If
                     nb_dossiers = nb_dossiers + .Rows(i).Item("nbstatut")

@@ -155,7 +155,7 @@ Public Class frm_Splash
         On Error Resume Next
 
         ' efface les fichiers societe par precaution 
-        repapp = Path.GetDirectoryName((System.Reflection.Assembly.GetExecutingAssembly.Location))
+        repapp = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
         leFichier = repapp & "\rapport.csv"
 
         '**************************************************************************************
