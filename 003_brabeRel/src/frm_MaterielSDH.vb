@@ -302,7 +302,7 @@ Public Class frm_MaterielSDH
 
 
         ' récupération du code du type
-        Dim mydb As New clsArticle
+        Dim larticle As New clsArticle
         ' modif
         Dim codeTypeSDH As String
 
@@ -320,7 +320,7 @@ Public Class frm_MaterielSDH
                 '
 
                 codeTypeSDH = mytab(0)
-                If Not mydb.charger(Trim(codeTypeSDH)) Then
+                If Not larticle.charger(Trim(codeTypeSDH)) Then
                     MsgBox("Code type incorrect !")
                     lst_Type.Focus()
                     Return False
